@@ -1,0 +1,51 @@
+Partial Class frmQueueData
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents stStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslTime As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslDate As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslInfo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSaveClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbFirst As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbLast As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbPrintForm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tmrStatus As System.Windows.Forms.Timer
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsmFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSaveClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmNavigation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFirst As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmPrevious As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmLast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tmrRotate As System.Windows.Forms.Timer
+    Friend WithEvents ssMessage As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslQueue As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtQueue As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents lblNameAbbr As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblName As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblQueue As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtNameAbbr As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtName As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qgUsers As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents _UserBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents lblAndOrUser As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblTimeOutDays As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDefApproval As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDefNotify As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtTimeOutDays As TELTANORSystem.GUI.Controls.TELTANORTextBox
+End Class

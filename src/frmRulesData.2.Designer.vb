@@ -1,0 +1,53 @@
+Partial Class frmRulesData
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsmFile As ToolStripMenuItem
+    Friend WithEvents tsmSave As ToolStripMenuItem
+    Friend WithEvents tsmSaveClose As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparatorClearMenu As ToolStripSeparator
+    Friend WithEvents tsmClear As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents tsmPrint As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents tsmClose As ToolStripMenuItem
+    Friend WithEvents tsmNavigation As ToolStripMenuItem
+    Friend WithEvents tsmFirst As ToolStripMenuItem
+    Friend WithEvents tsmPrevious As ToolStripMenuItem
+    Friend WithEvents tsmNext As ToolStripMenuItem
+    Friend WithEvents tsmLast As ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents tsbSave As ToolStripButton
+    Friend WithEvents tsbSaveClose As ToolStripButton
+    Friend WithEvents tsbClose As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents tsbClear As ToolStripButton
+    Friend WithEvents ToolStripSeparatorClearBar As ToolStripSeparator
+    Friend WithEvents tsbFirst As ToolStripButton
+    Friend WithEvents tsbPrevious As ToolStripButton
+    Friend WithEvents tsbNext As ToolStripButton
+    Friend WithEvents tsbLast As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents tsbPrintForm As ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents grpMain As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPeers As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboPeers As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents txtNameAbbr As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtName As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtId As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag10 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag9 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag8 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag7 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag6 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag5 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag4 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag3 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag2 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents txtFlag1 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Private WithEvents label5 As Label
+    Private WithEvents label4 As Label
+    Private WithEvents label3 As Label
+    Private WithEvents label1 As Label
+End Class
