@@ -9,8 +9,6 @@ Partial Friend Class frmUserData
 
 	#Region " ================== Parameters =================== "
 	' Standard parameters
-	Private Property __bindingSource As BindingSource ' Used strictly in the browsing environment
-	Private Property __updateBindingSource As BindingSource ' Used strictly in the updating environment
 
 	' Omit this if a suppoting form not connecting to the database.
 

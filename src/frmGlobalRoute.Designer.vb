@@ -39,12 +39,12 @@ Partial Class frmGlobalRoute
         Me.tsbMoveUp = New System.Windows.Forms.ToolStripButton()
         Me.tsbMoveDown = New System.Windows.Forms.ToolStripButton()
         Me.tsbDelete = New System.Windows.Forms.ToolStripButton()
-        Me.cboFunction = New QSSSystem.GUI.Controls.QSSComboBox()
+        Me.cboFunction = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
         Me.lblUser = New System.Windows.Forms.Label()
-        Me.lblGlobalEndRoutes = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.lblGlobalBegRoutes = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.qgEndRoutes = New QSSSystem.GUI.Controls.QSSGridNET()
-        Me.qgBegRoutes = New QSSSystem.GUI.Controls.QSSGridNET()
+        Me.lblGlobalEndRoutes = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.lblGlobalBegRoutes = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.qgEndRoutes = New TELTANORSystem.GUI.Controls.TELTANORGridNET()
+        Me.qgBegRoutes = New TELTANORSystem.GUI.Controls.TELTANORGridNET()
         Me.tslTime = New System.Windows.Forms.ToolStripStatusLabel()
         Me.stStatus = New System.Windows.Forms.StatusStrip()
         Me.tslDate = New System.Windows.Forms.ToolStripStatusLabel()
@@ -188,7 +188,7 @@ Partial Class frmGlobalRoute
         Me.cboFunction.AssociateLabelAutoSize = False
         Me.cboFunction.AssociateLabelHighlightOnFocus = False
         Me.cboFunction.AssociateLabelPadding = 0
-        Me.cboFunction.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.ConfigurationDefaultFromDatabase
+        Me.cboFunction.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.ConfigurationDefaultFromDatabase
         Me.cboFunction.AssociateLabelText = Nothing
         Me.cboFunction.BackColor = System.Drawing.Color.White
         Me.cboFunction.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
@@ -197,7 +197,7 @@ Partial Class frmGlobalRoute
         Me.cboFunction.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboFunction.FormattingEnabled = True
         Me.cboFunction.GrowOnGotFocus = False
-        Me.cboFunction.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.cboFunction.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.cboFunction.HasAssociateLabel = False
         Me.cboFunction.IsMasterFile = False
         Me.cboFunction.Location = New System.Drawing.Point(144, 19)
@@ -263,7 +263,7 @@ Partial Class frmGlobalRoute
         DataGridViewCellStyle10.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.qgEndRoutes.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle10
         Me.qgEndRoutes.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.qgEndRoutes.ColumnType = QSSSystem.GUI.Controls.QSSGridNET.GridColumnType.ComboBox
+        Me.qgEndRoutes.ColumnType = TELTANORSystem.GUI.Controls.TELTANORGridNET.GridColumnType.ComboBox
         DataGridViewCellStyle11.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle11.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -326,7 +326,7 @@ Partial Class frmGlobalRoute
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.qgBegRoutes.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle7
         Me.qgBegRoutes.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.qgBegRoutes.ColumnType = QSSSystem.GUI.Controls.QSSGridNET.GridColumnType.ComboBox
+        Me.qgBegRoutes.ColumnType = TELTANORSystem.GUI.Controls.TELTANORGridNET.GridColumnType.ComboBox
         DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle8.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -681,10 +681,10 @@ Partial Class frmGlobalRoute
     Friend WithEvents tsmPrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsmClose As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents lblGlobalEndRoutes As QSSSystem.GUI.Controls.QSSLabel
-    Friend WithEvents lblGlobalBegRoutes As QSSSystem.GUI.Controls.QSSLabel
-    Friend WithEvents qgEndRoutes As QSSSystem.GUI.Controls.QSSGridNET
-    Friend WithEvents qgBegRoutes As QSSSystem.GUI.Controls.QSSGridNET
+    Friend WithEvents lblGlobalEndRoutes As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblGlobalBegRoutes As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qgEndRoutes As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents qgBegRoutes As TELTANORSystem.GUI.Controls.TELTANORGridNET
     Friend WithEvents tmrStatus As System.Windows.Forms.Timer
     Friend WithEvents tmrRotate As System.Windows.Forms.Timer
     Friend WithEvents tsbChange As System.Windows.Forms.ToolStripButton
@@ -695,7 +695,7 @@ Partial Class frmGlobalRoute
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents tslMode As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents cboFunction As QSSSystem.GUI.Controls.QSSComboBox
+    Friend WithEvents cboFunction As TELTANORSystem.GUI.Controls.TELTANORComboBox
     Friend WithEvents lblUser As System.Windows.Forms.Label
     Friend WithEvents tsGrid As System.Windows.Forms.ToolStrip
     Friend WithEvents tsbMoveUp As System.Windows.Forms.ToolStripButton

@@ -1,9 +1,9 @@
 #Region " Imports Statements "
 
 Imports QSSSystem.Shared
-Imports QSSSystem.GUI.Controls
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.QSSNetBase.DataAccess
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.TELTANORNetBase.DataAccess
 
 #End Region
 
@@ -20,7 +20,7 @@ Partial Friend Class frmGlobalRoute
     Private _handlecombochange As Boolean = True
 #Region " Class Level Variables "
 
-    Dim _MyMode As QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE
+    Dim _MyMode As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE
     Dim _MyID As String
     Dim _Header As String
     'Since we do not want to run certain events while a form is still loading,
@@ -87,12 +87,12 @@ Partial Friend Class frmGlobalRoute
         Dim Linenumber As Integer
         Dim Success As Boolean = False
         Dim strErrorMessage As String = ""
-        Dim rec As QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto = Nothing
-        Dim VALUES As QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto
+        Dim rec As TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto = Nothing
+        Dim VALUES As TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto
         Dim beginCount As Integer = 1
         Dim endCount As Integer = 1
 
-        VALUES = New QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto
+        VALUES = New TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto
 
         ' Blank cells are skipped, and that includes the new-row placeholder. SeqNo is renumbered
         ' from the grid's visual order: rows A, blank, B go out as A with SeqNo 1 and B with SeqNo
@@ -105,7 +105,7 @@ Partial Friend Class frmGlobalRoute
 
             End If
 
-            VALUES.GlobalRoutes.Add(New QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteForCreationDto)
+            VALUES.GlobalRoutes.Add(New TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteForCreationDto)
 
             ' The list starts empty here and each kept row is appended just above, so beginCount -
             ' 1 is the index of the item just added.
@@ -141,7 +141,7 @@ Partial Friend Class frmGlobalRoute
 
             End If
 
-            VALUES.GlobalRoutes.Add(New QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteForCreationDto)
+            VALUES.GlobalRoutes.Add(New TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteForCreationDto)
 
             ' End rows are appended after every begin row, so this index is the begin-row count
             ' plus endCount - 1. After the first loop beginCount is one past the begin rows. With
@@ -171,7 +171,7 @@ Partial Friend Class frmGlobalRoute
 
         ' The whole set for the selected function goes in one call. A function must be selected,
         ' since SelectedValue is read with ToString.
-        If (New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto)).AddSingleRecord(Of QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto)(
+        If (New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto)).AddSingleRecord(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto)(
                 String.Format("/hrwfqueues/{0}/{1}", GetLogonDistrict, cboFunction.SelectedValue.ToString),
                 rec,
                 strErrorMessage,
@@ -229,7 +229,7 @@ Partial Friend Class frmGlobalRoute
         'as a children into a panel defined on the layout of the
         'form.
         Select Case _MyMode
-            Case QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE.DFM_INSPECT
+            Case TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DFM_INSPECT
                 tslMode.Text = "Inspect"
                 tsbInspect.Visible = False
                 tsmInspect.Visible = False
@@ -238,7 +238,7 @@ Partial Friend Class frmGlobalRoute
                 tsmInspect.Enabled = False
                 ' Change is offered only with GlobalWriteAccess; without it the form stays in
                 ' inspect mode.
-                If QSSSystem.QSSNetBase.QSSGlobal.GlobalWriteAccess Then
+                If TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GlobalWriteAccess Then
                     tsbChange.Enabled = True
                     tsmChange.Enabled = True
                 End If
@@ -259,7 +259,7 @@ Partial Friend Class frmGlobalRoute
                 tsGrid.Enabled = False
                 tsGrid2.Enabled = False
 
-            Case QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE.DFM_CHANGE
+            Case TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DFM_CHANGE
 
                 tslMode.Text = "Change"
 
@@ -270,7 +270,7 @@ Partial Friend Class frmGlobalRoute
                 tsbChange.Enabled = False
                 tsmChange.Enabled = False
 
-                If QSSSystem.QSSNetBase.QSSGlobal.GlobalWriteAccess Then
+                If TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GlobalWriteAccess Then
                     tsmSave.Enabled = True
                     tsmSaveClose.Enabled = True
                     tsbSave.Visible = True
@@ -593,7 +593,7 @@ Partial Friend Class frmGlobalRoute
 
     Private Sub PrintForm()
 
-        QSSSystem.QSSNetBase.QSSFormPrinter.PrintForm(Me, True, True)
+        TELTANORSystem.TELTANORNetBase.TELTANORFormPrinter.PrintForm(Me, True, True)
 
     End Sub
 
@@ -640,9 +640,9 @@ Partial Friend Class frmGlobalRoute
 
     Public Function GetRoutes() As Boolean
         Dim ERRMSG As String = ""
-        Dim RECS As List(Of QSSNetRestClients.DTO.HRSPay.HrwfRouteDto) = Nothing
+        Dim RECS As List(Of TELTANORNetRestClients.DTO.HRSPay.HrwfRouteDto) = Nothing
 
-        Call (New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfRouteDto)).GetListOfRecords(
+        Call (New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfRouteDto)).GetListOfRecords(
                                                                     String.Format("/hrwfroutes/{0}", GetLogonDistrict),
                                                                     RECS,
                                                                     ERRMSG)
@@ -680,9 +680,9 @@ Partial Friend Class frmGlobalRoute
 
     Public Function GetFunctions() As Boolean
         Dim ERRMSG As String = ""
-        Dim RECS As List(Of QSSNetRestClients.DTO.HRSPay.HrwfFunctionDto) = Nothing
+        Dim RECS As List(Of TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto) = Nothing
 
-        Call (New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfFunctionDto)).GetListOfRecords(
+        Call (New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto)).GetListOfRecords(
                                                                     String.Format("/hrwffunctions/{0}", GetLogonDistrict),
                                                                     RECS,
                                                                     ERRMSG)
@@ -720,9 +720,9 @@ Partial Friend Class frmGlobalRoute
     Public Function GetGlobalRoute() As Boolean
 
         Dim ERRMSG As String = ""
-        Dim RECS As List(Of QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto) = Nothing
+        Dim RECS As List(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto) = Nothing
 
-        Call (New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto)).GetListOfRecords(
+        Call (New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto)).GetListOfRecords(
                                                                     String.Format("/hrwfglobalroutes/{0}/{1}", GetLogonDistrict, cboFunction.SelectedValue.ToString),
                                                                     RECS,
                                                                     ERRMSG)
@@ -776,19 +776,19 @@ Partial Friend Class frmGlobalRoute
 
     Private Sub SetupMenuIcons()
 
-        Me.Icon = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoTOOLS24")
+        Me.Icon = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoTOOLS24")
 
         tsmSave.ToolTipText = "Save"
-        tsmSave.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoDISJ24").ToBitmap
+        tsmSave.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoDISJ24").ToBitmap
 
         tsmSaveClose.ToolTipText = "Save and Close"
-        tsmSaveClose.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoFOLDERANDDISK24").ToBitmap
+        tsmSaveClose.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoFOLDERANDDISK24").ToBitmap
 
         tsmPrint.ToolTipText = "Print this Form"
-        tsmPrint.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoPRINTSCREEN24").ToBitmap
+        tsmPrint.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap
 
         tsmClose.ToolTipText = "Close this Form"
-        tsmClose.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoEXITS24").ToBitmap
+        tsmClose.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoEXITS24").ToBitmap
 
     End Sub
 
@@ -798,32 +798,32 @@ Partial Friend Class frmGlobalRoute
         'to make them visually more appealing to the user.
 
         tsbSave.ToolTipText = "Save [F9]"
-        tsbSave.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoDISJ24").ToBitmap
+        tsbSave.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoDISJ24").ToBitmap
 
         tsbClose.ToolTipText = "Close [F12]"
-        tsbClose.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoEXITS24").ToBitmap
+        tsbClose.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoEXITS24").ToBitmap
 
         tsbSaveClose.ToolTipText = "Save and Close [Ctrl + F9]"
-        tsbSaveClose.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoFOLDERANDDISK24").ToBitmap
+        tsbSaveClose.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoFOLDERANDDISK24").ToBitmap
 
         tsbPrintForm.ToolTipText = "Print this Form [F11]"
-        tsbPrintForm.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoPRINTSCREEN24").ToBitmap
+        tsbPrintForm.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap
 
-        tsbDelete.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoERASE24").ToBitmap
-        tsbMoveUp.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoMOVEROWUP24").ToBitmap
-        tsbMoveDown.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoMOVEROWDOWN24").ToBitmap
+        tsbDelete.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoERASE24").ToBitmap
+        tsbMoveUp.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoMOVEROWUP24").ToBitmap
+        tsbMoveDown.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap
 
-        tsbDelete2.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoERASE24").ToBitmap
-        tsbMoveUp2.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoMOVEROWUP24").ToBitmap
-        tsbMoveDown2.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoMOVEROWDOWN24").ToBitmap
+        tsbDelete2.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoERASE24").ToBitmap
+        tsbMoveUp2.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoMOVEROWUP24").ToBitmap
+        tsbMoveDown2.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap
     End Sub
 
     Public Sub ShowForm(ByVal caller As Object)
 
         MyBase.Show()
 
-        tsbInspect.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoSEARCH224").ToBitmap()
-        tsbChange.Image = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoUP24").ToBitmap()
+        tsbInspect.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoSEARCH224").ToBitmap()
+        tsbChange.Image = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoUP24").ToBitmap()
 
         cmdInspect()
 
@@ -835,14 +835,14 @@ Partial Friend Class frmGlobalRoute
     Private Sub cmdChange()
 
         'Set to change mode.
-        _MyMode = QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE.DFM_CHANGE
+        _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DFM_CHANGE
         SetFormMode()
         qgBegRoutes.Focus()
 
     End Sub
     Private Sub cmdInspect()
 
-        _MyMode = QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE.DFM_INSPECT
+        _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DFM_INSPECT
         SetFormMode()
 
     End Sub
@@ -858,7 +858,7 @@ Partial Friend Class frmGlobalRoute
         tslTime.Text = Date.Now.ToLongTimeString.ToString(objDateFormat)
 
         'place the date/time and district information in the toolstriplabel
-        gstrDistrictInfo = "Yr: " & getFullYear(QSSSystem.QSSNetBase.QSSClass.UserYear) & " Dist: " & modMain.gstrActiveDiNo & " Site: " & ProcessSiteNumber(QSSSystem.QSSNetBase.QSSClass.UserSite)
+        gstrDistrictInfo = "Yr: " & getFullYear(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear) & " Dist: " & modMain.gstrActiveDiNo & " Site: " & ProcessSiteNumber(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserSite)
         tslInfo.Text = gstrDistrictInfo
 
     End Sub
@@ -988,7 +988,7 @@ Partial Friend Class frmGlobalRoute
         Else
 
             ' Only change mode can hold edits, so inspect mode closes without asking.
-            If _IsDirty = True And _MyMode = QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE.DFM_CHANGE Then
+            If _IsDirty = True And _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DFM_CHANGE Then
 
                 Select Case MessageBox.Show("You have unsaved changes in this form. Do you want to save them before moving to another record?", "Save Dialog", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     Case DialogResult.No
@@ -1024,7 +1024,7 @@ Partial Friend Class frmGlobalRoute
 
         FormHolding(False)
 
-        MsgBox("Records were successfully updated.", MsgBoxStyle.Information, QSSGlobal.ApplicationFriendlyName & " - Update Succeeded")
+        MsgBox("Records were successfully updated.", MsgBoxStyle.Information, TELTANORGlobal.ApplicationFriendlyName & " - Update Succeeded")
 
         If _SaveClose Then
             CloseForm()
@@ -1081,7 +1081,7 @@ Partial Friend Class frmGlobalRoute
 
         End If
 
-        If _IsDirty = True And _MyMode = QSSSystem.ConstantsAndStructures.QSSEnumerations.DATA_FORM_MODE.DFM_CHANGE Then
+        If _IsDirty = True And _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DFM_CHANGE Then
 
         Select Case MessageBox.Show("You have unsaved changes in this form. Do you want to save them before moving to another record?", "Save Dialog", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             ' No falls through and reloads the newly chosen function's routes, discarding the

@@ -9,13 +9,6 @@ Partial Class frmGroupData
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' __bindingSource is the record list that navigation moves through. __updateBindingSource is
-    ''' set only in the edit and add branch of BindData.
-    ''' </summary>
-    Private Property __bindingSource As BindingSource
-    Private Property __updateBindingSource As BindingSource
-
-    ''' <summary>
     ''' This binds the header controls and both grids to the current record. Every error is
     ''' swallowed, and the dirty flag is cleared at the end.
     ''' </summary>

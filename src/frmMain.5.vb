@@ -1,7 +1,8 @@
 Option Explicit On
 Option Strict On
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.GUI.Controls
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORNetRestClients.DTO.HRSPay
 Imports System.Data.OleDb
 Imports System.Data.Odbc
 
@@ -67,7 +68,7 @@ Partial Public Class frmMain
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' End terminates the process whether or not QSSCloseQCC throws.
-            QSSClass.QSSCloseQCC()
+            TELTANORClass.TELTANORCloseQCC()
         Catch ex As Exception
         Finally
             End
@@ -93,7 +94,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Closes any progress display still open; failures are ignored.
-            QSSGlobal.CloseProgress()
+            TELTANORGlobal.CloseProgress()
         Catch
 
         End Try
@@ -111,7 +112,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The caption is rebuilt from gstrActiveDiNo and QSSClass.UserDiName, so it shows the
         ' district currently active.
-        CoreRoutines.SetupFormCaption(Me, QSSGlobal.ApplicationFriendlyName, gstrActiveDiNo & " - " & QSSClass.UserDiName, "Contoso/OASIS")
+        CoreRoutines.SetupFormCaption(Me, TELTANORGlobal.ApplicationFriendlyName, gstrActiveDiNo & " - " & TELTANORClass.UserDiName, "Contoso/OASIS")
     End Sub
 
     Private Sub tsMain_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tsMain.ItemClicked
@@ -130,7 +131,7 @@ Partial Public Class frmMain
 
 #Region "Main Menu"
     Private Sub mnuShowStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowStatus.Click
-        QSSGlobal.ShowStatus()
+        TELTANORGlobal.ShowStatus()
     End Sub
 
     Private Sub MenuItemClicked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmAddNew.Click, tsmAddFrom.Click, tsmInspect.Click, tsmClear.Click, tsmDelete.Click,
@@ -145,7 +146,7 @@ Partial Public Class frmMain
         Me.Close()
     End Sub
     Public Sub PrintForm() Implements ITerminator.PrintForm
-        QSSFormPrinter.PrintForm(CType(Me, Form), True, True)
+        TELTANORFormPrinter.PrintForm(CType(Me, Form), True, True)
     End Sub
 
     Private Sub mnuClearSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClearSettings.Click
@@ -244,11 +245,11 @@ Partial Public Class frmMain
         Select Case _SelectedTreeNode
             Case "NodeUsers"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfUserDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfUserDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfUserDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfUserDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -264,7 +265,7 @@ Partial Public Class frmMain
                     ' Users are deleted at /hrwfusers/{district}/{UserId}, with the district from
                     ' GetLogonDistrict. On failure, strResponse carries the text shown to the
                     ' user.
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfUserDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfUserDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfusers/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.UserId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -282,11 +283,11 @@ Partial Public Class frmMain
                 End Try
             Case "NodeQueues"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfQueueDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfQueueDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfQueueDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfQueueDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -300,7 +301,7 @@ Partial Public Class frmMain
                     DisplayStatus("Deleting...")
                     strResponse = ""
                     ' Queues are keyed by district and QueueId.
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfQueueDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfQueueDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfqueues/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.QueueId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -316,17 +317,17 @@ Partial Public Class frmMain
                 End Try
             Case "NodeRules"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfRuleDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfRuleDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfRuleDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfRuleDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
                     End If
                     strResponse = ""
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfQueueDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfQueueDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfrules/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.RuleId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -344,11 +345,11 @@ Partial Public Class frmMain
 
             Case "NodeNodes"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfNodeDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfNodeDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfNodeDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfNodeDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -362,7 +363,7 @@ Partial Public Class frmMain
                     DisplayStatus("Deleting...")
                     strResponse = ""
                     ' Nodes are keyed by district and NodeId.
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfNodeDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfNodeDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfnodes/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.NodeId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -380,11 +381,11 @@ Partial Public Class frmMain
 
             Case "NodeGroups"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfGroupDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfGroupDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfGroupDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfGroupDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -398,7 +399,7 @@ Partial Public Class frmMain
                     DisplayStatus("Deleting...")
                     strResponse = ""
                     ' Groups are keyed by district and GroupId.
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfGroupDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGroupDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfgroups/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.GroupId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -415,11 +416,11 @@ Partial Public Class frmMain
                 End Try
             Case "NodeRoutes"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfRouteDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfRouteDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfRouteDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfRouteDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -433,7 +434,7 @@ Partial Public Class frmMain
                     DisplayStatus("Deleting...")
                     strResponse = ""
                     ' Routes are keyed by district and RouteId.
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfRouteDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfRouteDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfroutes/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.RouteId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -450,11 +451,11 @@ Partial Public Class frmMain
                 End Try
             Case "NodeFunctions"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfFunctionDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfFunctionDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -468,7 +469,7 @@ Partial Public Class frmMain
                     DisplayStatus("Deleting...")
                     strResponse = ""
                     ' Functions are keyed by district and FunctionId.
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfFunctionDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwffunctions/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.FunctionId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -485,11 +486,11 @@ Partial Public Class frmMain
                 End Try
             Case "NodeAssociations"
                 Try
-                    Dim recSelected As QSSNetRestClients.DTO.HRSPay.HrwfAssociationDto
+                    Dim recSelected As TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationDto
                     Dim bindingSource As BindingSource
 
                     bindingSource = CType(qgResults.DataSource, BindingSource)
-                    recSelected = CType(bindingSource.Current, QSSNetRestClients.DTO.HRSPay.HrwfAssociationDto)
+                    recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationDto)
 
                     If recSelected Is Nothing Then
                         Exit Sub
@@ -502,7 +503,7 @@ Partial Public Class frmMain
 
                     DisplayStatus("Deleting...")
                     strResponse = ""
-                    Dim result = New QSSNetRestClients.WebApiSyncCalls(Of QSSNetRestClients.DTO.HRSPay.HrwfAssociationDto)() _
+                    Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfassociations/{0}/{1}/{2}/{3}", GlobalAPICalls.GetLogonDistrict(), recSelected.FunctionId, recSelected.AssociationType, recSelected.AssociationId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
@@ -534,6 +535,70 @@ Partial Public Class frmMain
         LaunchDataForm()
     End Sub
 
+
+    ''' <summary>
+    ''' Opens the selected node's data form in the mode just set. Inspect and Change share the
+    ''' grid's BindingSource; AddNew gets a new creation record, AddFrom one copied from the
+    ''' selected record with its key left blank. A node with no data form goes back to Lookup.
+    ''' </summary>
+    Private Sub LaunchDataForm()
+        FormHolding(True)
+        Dim gridSource As BindingSource = TryCast(qgResults.DataSource, BindingSource)
+        If _MainMode <> Program_Modes.AddNew AndAlso (gridSource Is Nothing OrElse gridSource.Current Is Nothing) Then
+            DataFormClosed(_SelectedTreeNode, False)
+            Exit Sub
+        End If
+        Select Case _SelectedTreeNode
+            Case "NodeUsers"
+                Call New frmUserData().ShowForm(DataFormSource(gridSource, New HrwfUserForCreationDto, "UserId"))
+            Case "NodeGroups"
+                Call New frmGroupData().ShowForm(DataFormSource(gridSource, New HrwfGroupForCreationDto, "GroupId"))
+            Case "NodeQueues"
+                Call New frmQueueData().ShowForm(DataFormSource(gridSource, New HrwfQueueForCreationDto, "QueueId"))
+            Case "NodeRules"
+                frmRulesData.ShowForm(DataFormSource(gridSource, New HrwfRuleForCreationDto, "RuleId"))
+            Case "NodeRoutes"
+                Call New frmRouteData().ShowForm(DataFormSource(gridSource, New HrwfRouteForCreationDto, "RouteId"))
+            Case "NodeFunctions"
+                frmFunctionData.ShowForm(DataFormSource(gridSource, New HrwfFunctionForCreationDto, "FunctionId"))
+            Case "NodeAssociations"
+                If _MainMode = Program_Modes.AddFrom Then
+                    Dim selected As HrwfAssociationDto = CType(gridSource.Current, HrwfAssociationDto)
+                    frmAssociationsData.ShowForm(DataFormSource(gridSource, New HrwfAssociationDto, "AssociationId"), selected.FunctionId, selected.AssociationType)
+                Else
+                    frmAssociationsData.ShowForm(DataFormSource(gridSource, New HrwfAssociationForCreationDto, "AssociationId"))
+                End If
+            Case Else
+                DataFormClosed(_SelectedTreeNode, False)
+        End Select
+    End Sub
+
+    Private Function DataFormSource(gridSource As BindingSource, newRecord As Object, keyProperty As String) As BindingSource
+        If _MainMode = Program_Modes.Inspect OrElse _MainMode = Program_Modes.Change Then Return gridSource
+        If _MainMode = Program_Modes.AddFrom Then
+            CopyRecord(gridSource.Current, newRecord)
+            newRecord.GetType().GetProperty(keyProperty).SetValue(newRecord, "")
+        End If
+        Return New BindingSource With {.DataSource = newRecord}
+    End Function
+
+    ''' <summary>Copies the properties that both records name, child lists element by element.</summary>
+    Private Shared Sub CopyRecord(source As Object, target As Object)
+        For Each prop As Reflection.PropertyInfo In target.GetType().GetProperties()
+            Dim from As Reflection.PropertyInfo = source.GetType().GetProperty(prop.Name)
+            If from Is Nothing Then Continue For
+            Dim targetList As IList = TryCast(prop.GetValue(target), IList)
+            If targetList Is Nothing Then
+                prop.SetValue(target, from.GetValue(source))
+            ElseIf from.GetValue(source) IsNot Nothing Then
+                For Each item As Object In CType(from.GetValue(source), IEnumerable)
+                    Dim copy As Object = Activator.CreateInstance(prop.PropertyType.GetGenericArguments()(0))
+                    CopyRecord(item, copy)
+                    targetList.Add(copy)
+                Next
+            End If
+        Next
+    End Sub
     Private Sub cmdChangeDistrict()
         FormHolding(True)
         ' A cached form is reused until it is disposed, so _ChangeDistForm must already hold an

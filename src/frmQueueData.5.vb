@@ -6,7 +6,6 @@ Partial Friend Class frmQueueData
     Inherits System.Windows.Forms.Form
 
 #Region "Private Properties"
-    Private Property __updateBindingSource As BindingSource
     Private _HandleSelection As Boolean = True
 
     Private _CompletedLoad As Boolean = False

@@ -12,6 +12,13 @@ Partial Public Class frmRulesData
 End Class
 
 #Region " Generic dropdown "
+Public Interface IGenericDropdownItem
+    Property ValueMember As String
+    Property DisplayMember As String
+    ReadOnly Property FormattedDisplayMember As String
+    ReadOnly Property FormattedValueMember As String
+End Interface
+
 Public Class GenericDropdownItem
     Implements IGenericDropdownItem, ICloneable
     Private _valueMemberFormatter As Func(Of IGenericDropdownItem, String) = Function(o) o.ValueMember

@@ -9,8 +9,6 @@ Imports TELTANORSystem.TELTANORNetBase
 Partial Friend Class frmUserData
     Inherits System.Windows.Forms.Form
 
-    Private Property __bindingSource As System.Windows.Forms.BindingSource
-    Private Property __updateBindingSource As System.Windows.Forms.BindingSource
 
     Private Function SaveData() As Boolean
         ' This is a re-entry guard: a second save while one is running returns False at once. The

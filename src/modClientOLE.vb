@@ -49,6 +49,25 @@ Public Class MyServerStatusCallBack : Implements IServerStatus
     End Sub
 End Class
 
+''' <summary>
+''' Raised when the XDS service has returned the settings or the master files, or has saved the
+''' settings.
+''' </summary>
+Public Class MyXDSCallBack : Implements IXDSCallBack
+    Public Event DoneGettingSettings(ByVal sender As Object, ByVal settingsEntry() As QSSXDSProxy.SettingsEntryNET)
+    Public Event DoneGettingMF(ByVal sender As Object)
+    Public Event DoneUpdatingSettings(ByVal sender As Object)
+    Public Sub SettingsReturned(ByVal sender As Object, ByVal settingsEntry() As QSSXDSProxy.SettingsEntryNET) Implements IXDSCallBack.SettingsReturned
+        RaiseEvent DoneGettingSettings(sender, settingsEntry)
+    End Sub
+    Public Sub MasterFilesReturned(ByVal sender As Object) Implements IXDSCallBack.MasterFilesReturned
+        RaiseEvent DoneGettingMF(sender)
+    End Sub
+    Public Sub SettingsUpdated(ByVal sender As Object) Implements IXDSCallBack.SettingsUpdated
+        RaiseEvent DoneUpdatingSettings(sender)
+    End Sub
+End Class
+
 Public Class MyServerTimerCallBack : Implements IServerTimerCallBack
     Public Event ServerTimerTick()
     Public Sub Tick() Implements IServerTimerCallBack.Tick

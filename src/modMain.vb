@@ -67,6 +67,7 @@ Module modMain
         AddFrom
         Delete
         Lookup
+        Browsing = Inspect
     End Enum
 
 #Region "Peer Data"

@@ -1,0 +1,525 @@
+' Stand-in for the outside TELTANOR framework (TELTANORSystem.GUI.Controls): the controls the
+' designers place, built on the WinForms controls they stand for. It is not the framework itself.
+' Properties that only the designers set are plain properties.
+Imports System.ComponentModel
+Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
+
+Namespace TELTANORSystem.GUI.Controls
+
+    ''' <summary>A DataGridView with the framework's row helpers and its ValidateCell and Dirty events.</summary>
+    Public Class TELTANORGridNET
+        Inherits DataGridView
+
+        Public Enum GridColumnType
+            Standard
+            List
+            Text
+            [Public]
+            ComboBox
+            qrGroup
+        End Enum
+
+        Public Event ValidateCell(Row As Integer, Column As Integer, Value As String, Cancel As Boolean)
+        Public Event Dirty(Reason As String)
+        Public Event UserEntryControlGotFocus(MaxLength As Integer)
+
+        Public Property ColumnType As GridColumnType
+        Public Property FileSaveLocation As String
+        Public Property GlobalGLDSYSDistrict As Object
+        Public Property AutoTabInReadOnlyCell As Boolean
+        Public Property ChangeCellOnRightClick As Boolean
+        Public Property GridBold As Boolean
+        Public Property GridFont As Font
+        Public Property GrowingCombo As Boolean
+        Public Property HeaderBold As Boolean
+        Public Property HeaderFont As Font
+        Public Property ImportAllowFixedLengthFile As Boolean
+        Public Property ImportAppendData As Boolean
+        Public Property ImportBypassRowsWithDuplicateData As Boolean
+        Public Property ImportColumns As Integer
+        Public Property ImportFileLocation As String
+        Public Property ImportFixedLengthFileFilter As String
+        Public Property ImportFixedLengthFileFilterCol As Integer
+        Public Property ImportMaximumRows As Integer
+        Public Property ImportProcessEveryAcctLine As Boolean
+        Public Property ImportRemoveHeader As Boolean
+        Public Property ImportReturnFixedLengthFileRow As Boolean
+        Public Property InterceptTabs As Boolean
+        Public Property JustCalculateNoOfPages As Boolean
+        Public Property Persistence As Boolean
+        Public Property PresetNewAccountClassColumnWithWildCards As Boolean
+        Public Property ProcessBackTabKeyPressed As Boolean
+        Public Property RowHeight As Integer
+        Public Property SmartCombo As Boolean
+        Public Property WordWrap As Boolean
+
+        ''' <summary>False makes the grid read-only; True lets the user edit its cells.</summary>
+        <DefaultValue(True)>
+        Public Property Editable As Boolean
+            Get
+                Return Not [ReadOnly]
+            End Get
+            Set(value As Boolean)
+                [ReadOnly] = Not value
+                EditMode = If(value, DataGridViewEditMode.EditOnKeystrokeOrF2, DataGridViewEditMode.EditProgrammatically)
+            End Set
+        End Property
+
+        ''' <summary>Whether the grid shows the row for adding a new one.</summary>
+        Public Property AllowAddNew As Boolean
+            Get
+                Return AllowUserToAddRows
+            End Get
+            Set(value As Boolean)
+                AllowUserToAddRows = value
+            End Set
+        End Property
+
+        ''' <summary>The current row, or -1 when there is none.</summary>
+        <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property RowIndex As Integer
+            Get
+                Return If(CurrentCell Is Nothing, -1, CurrentCell.RowIndex)
+            End Get
+        End Property
+
+        Public Function GetCurrentRow() As Integer
+            Return RowIndex
+        End Function
+
+        ''' <summary>Makes a row current, in the current column or the first visible one.</summary>
+        Public Sub GoToRow(row As Integer)
+            Dim col As Integer = If(CurrentCell Is Nothing, -1, CurrentCell.ColumnIndex)
+            If col < 0 OrElse Not Columns(col).Visible Then col = Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index
+            CurrentCell = Me(col, row)
+        End Sub
+
+        Public Sub GotoCell(column As Integer, row As Integer, edit As Boolean)
+            CurrentCell = Me(column, row)
+            If edit AndAlso Not [ReadOnly] Then BeginEdit(True)
+        End Sub
+
+        Public Sub MoveToFirstRow()
+            If Rows.Count > 0 Then GoToRow(0)
+        End Sub
+        Public Sub MoveToLastRow()
+            If Rows.Count > 0 Then GoToRow(Rows.Count - 1)
+        End Sub
+        Public Sub MoveToNextRow()
+            If RowIndex < Rows.Count - 1 Then GoToRow(RowIndex + 1)
+        End Sub
+        Public Sub MoveToPreviousRow()
+            If RowIndex > 0 Then GoToRow(RowIndex - 1)
+        End Sub
+
+        Public Sub RemoveRow(row As Integer)
+            Rows.RemoveAt(row)
+            RaiseEvent Dirty("RemoveRow")
+        End Sub
+
+        ''' <summary>Empties the grid: the rows of a bound table, or the grid's own rows.</summary>
+        Public Sub ClearGrid()
+            Dim table As DataTable = TryCast(DataSource, DataTable)
+            If table Is Nothing AndAlso TypeOf DataSource Is DataView Then table = CType(DataSource, DataView).Table
+            If table IsNot Nothing Then
+                table.Rows.Clear()
+            ElseIf DataSource IsNot Nothing Then
+                DataSource = Nothing
+            Else
+                Rows.Clear()
+            End If
+        End Sub
+
+        Public Function GetCellValue(column As Integer, row As Integer) As Object
+            Return Me(column, row).Value
+        End Function
+
+        Public Sub SetCellValue(column As Integer, row As Integer, value As Object)
+            Me(column, row).Value = value
+        End Sub
+
+        ''' <summary>Writes the grid's visible columns and rows, tab separated, to a file under FileSaveLocation.</summary>
+        Public Function OutputGrid() As String
+            Dim folder As String = If(FileSaveLocation, "").Replace("\"c, IO.Path.DirectorySeparatorChar)
+            If folder = "" Then folder = IO.Path.GetTempPath()
+            IO.Directory.CreateDirectory(folder)
+            Dim file As String = IO.Path.Combine(folder, Name & "-" & Now.ToString("yyyyMMdd-HHmmss-fff") & ".txt")
+            Dim cols As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            Dim lines As New List(Of String) From {String.Join(ControlChars.Tab, cols.Select(Function(c) c.HeaderText))}
+            For Each r As DataGridViewRow In Rows
+                If r.Visible AndAlso Not r.IsNewRow Then lines.Add(String.Join(ControlChars.Tab, cols.Select(Function(c) Convert.ToString(r.Cells(c.Index).FormattedValue))))
+            Next
+            IO.File.WriteAllLines(file, lines)
+            Return file
+        End Function
+
+        Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
+            MyBase.OnCellValidating(e)
+            Dim cancel As Boolean = e.Cancel
+            RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), cancel)
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
+        End Sub
+
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            MyBase.OnUserAddedRow(e)
+            RaiseEvent Dirty("UserAddedRow")
+        End Sub
+
+        Protected Overrides Sub OnUserDeletedRow(e As DataGridViewRowEventArgs)
+            MyBase.OnUserDeletedRow(e)
+            RaiseEvent Dirty("UserDeletedRow")
+        End Sub
+
+        Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
+            MyBase.OnEditingControlShowing(e)
+            Dim box As TextBox = TryCast(e.Control, TextBox)
+            RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
+        End Sub
+    End Class
+
+    Public Class TELTANORComboBox
+        Inherits ComboBox
+
+        Public Property AssociateLabel As Label
+        Public Property AssociateLabelAutoSize As Boolean
+        Public Property AssociateLabelHighlightOnFocus As Boolean
+        Public Property AssociateLabelPadding As Integer
+        Public Property AssociateLabelPosition As TELTANORCaptionlabelPosition
+        Public Property AssociateLabelText As String
+        Public Property BackColorOnUnEditable As Color
+        Public Property GrowOnGotFocus As Boolean
+        Public Property GrowToFit As TELTANORControlGrowToFitSpecs
+        Public Property HasAssociateLabel As Boolean
+        Public Property IsMasterFile As Boolean
+
+        ''' <summary>False stops the user from changing the choice.</summary>
+        <DefaultValue(True)>
+        Public Property Editable As Boolean
+            Get
+                Return Enabled
+            End Get
+            Set(value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        ''' <summary>Empties the list, unbinding it first.</summary>
+        Public Sub Clear()
+            If DataSource IsNot Nothing Then DataSource = Nothing
+            Items.Clear()
+        End Sub
+
+        Public Sub AddItem(item As String)
+            Items.Add(item)
+        End Sub
+
+        Public ReadOnly Property ListCount As Integer
+            Get
+                Return Items.Count
+            End Get
+        End Property
+    End Class
+
+    Public Class TELTANORTextBox
+        Inherits TextBox
+
+        Public Property AllowNegativeNumbers As Boolean
+        Public Property AssociateLabel As Label
+        Public Property AssociateLabelAutoSize As Boolean
+        Public Property AssociateLabelHighlightOnFocus As Boolean
+        Public Property AssociateLabelPadding As Integer
+        Public Property AssociateLabelPosition As TELTANORCaptionlabelPosition
+        Public Property AssociateLabelText As String
+        Public Property BackColorOnFocus As Color
+        Public Property BackColorOnUnEditable As Color
+        Public Property ChangeBackColorOnFocus As Boolean
+        Public Property ContentSpec As TELTANORTextSpec
+        Public Property EnforceLowerCase As Boolean
+        Public Property EnforceNormalCase As Boolean
+        Public Property EnforceUpperCase As Boolean
+        Public Property HasAssociateLabel As Boolean
+        Public Property MoneyPrecision As Integer
+        Public Property StripTabsAndNewlinesFromClipboardText As Boolean
+        Public Property StripTabsFromClipboardText As Boolean
+
+        ''' <summary>False makes the box read-only.</summary>
+        <DefaultValue(True)>
+        Public Property Editable As Boolean
+            Get
+                Return Not [ReadOnly]
+            End Get
+            Set(value As Boolean)
+                [ReadOnly] = Not value
+            End Set
+        End Property
+    End Class
+
+    Public Class TELTANORCheckBox
+        Inherits CheckBox
+
+        ''' <summary>False stops the user from ticking or unticking the box.</summary>
+        <DefaultValue(True)>
+        Public Property Editable As Boolean
+            Get
+                Return AutoCheck
+            End Get
+            Set(value As Boolean)
+                AutoCheck = value
+            End Set
+        End Property
+    End Class
+
+    Public Class TELTANORLabel
+        Inherits Label
+
+        Public Property BorderColor As Color
+        Public Property BorderDashStyle As Drawing2D.DashStyle
+        Public Property BorderWidth As Single
+        Public Property OnFocusForeColor As Color
+        Public Property WillDrawBorder As Boolean
+    End Class
+
+    ''' <summary>A date picker whose DateOnScreen is ZERO_DATE while no date is chosen.</summary>
+    Public Class TELTANORDateTimePicker
+        Inherits DateTimePicker
+
+        Public Shared ReadOnly ZERO_DATE As Date = #1/1/1900#
+
+        Public Property AssociateLabel As Label
+        Public Property AssociateLabelAutoSize As Boolean
+        Public Property AssociateLabelHighlightOnFocus As Boolean
+        Public Property AssociateLabelPadding As Integer
+        Public Property AssociateLabelPosition As TELTANORCaptionlabelPosition
+        Public Property AssociateLabelText As String
+        Public Property BackColorOnUnEditable As Color
+        Public Property DateOnError As TELTANORDateOnErrorSpecs
+        Public Property DateTimeFormat As TELTANORDateTimeFormat
+        Public Property HasAssociateLabel As Boolean
+        Public Property Style As TELTANORDatePickerStyle
+
+        <DefaultValue(True)>
+        Public Property Editable As Boolean
+            Get
+                Return Enabled
+            End Get
+            Set(value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        <Bindable(True)>
+        Public Property DateOnScreen As Date
+            Get
+                If ShowCheckBox AndAlso Not Checked Then Return ZERO_DATE
+                Return Value.Date
+            End Get
+            Set(value As Date)
+                If value <= ZERO_DATE OrElse value < MinDate Then
+                    Checked = False
+                Else
+                    Me.Value = value
+                    Checked = True
+                End If
+            End Set
+        End Property
+
+        Public Sub ClearDate()
+            DateOnScreen = ZERO_DATE
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' An account-number box: FldCount fields of FldLen characters, each followed by its delimiter
+    ''' (the last by none). Numeric fields take digits only, and "?" where AllowQuestionMark is set.
+    ''' ClipText is the number without delimiters; FormattedText is it laid out.
+    ''' </summary>
+    Public Class TELTANORAccountClass
+        Inherits ComboBox
+
+        Private ReadOnly _Len As New List(Of Integer)
+        Private ReadOnly _Delim As New List(Of String)
+        Private ReadOnly _Numeric As New List(Of Boolean)
+        Private ReadOnly _Fill As New List(Of String)
+        Private _Editable As Boolean = True
+
+        Public Property AcctTitle As String
+        Public Property AllowDropList As Boolean
+        Public Property AllowLookUp As Boolean
+        Public Property AllowPseudo As Boolean
+        Public Property AllowQuestionMark As Boolean
+        Public Property AllowQuestionMarksHistory As Boolean
+        Public Property AssociateLabelAutoSize As Boolean
+        Public Property AssociateLabelHighlightOnFocus As Boolean
+        Public Property AssociateLabelPadding As Integer
+        Public Property AssociateLabelPosition As TELTANORCaptionlabelPosition
+        Public Property AssociateLabelText As String
+        Public Property BackColorOnFocus As Color
+        Public Property BackColorOnUnEditable As Color
+        Public Property ChangeBackColorOnFocus As Boolean
+        Public Property DataName As String
+        Public Property FldCount As Integer
+        Public Property FldPresetAllFields As String = ""
+        Public Property GrowOnGotFocus As Boolean
+        Public Property GrowToFit As TELTANORControlGrowToFitSpecs
+        Public Property HasAssociateLabel As Boolean
+        Public Property HeaderToolTip As String
+        Public Property IsMasterFile As Boolean
+        Public Property PromptChar As Char
+        Public Property PseudoMode As Boolean
+        Public Property SelLength As Integer
+        Public Property SelStart As Integer
+
+        Private Shared Sub Grow(Of T)(list As List(Of T), index As Integer, empty As T)
+            While list.Count <= index
+                list.Add(empty)
+            End While
+        End Sub
+
+        Public Property FldLen(index As Integer) As Integer
+            Get
+                Grow(_Len, index, 0)
+                Return _Len(index)
+            End Get
+            Set(value As Integer)
+                Grow(_Len, index, 0)
+                _Len(index) = value
+            End Set
+        End Property
+
+        Public Property FldDelimiter(index As Integer) As String
+            Get
+                Grow(_Delim, index, "")
+                Return _Delim(index)
+            End Get
+            Set(value As String)
+                Grow(_Delim, index, "")
+                _Delim(index) = If(value, "")
+            End Set
+        End Property
+
+        Public Property FldNumeric(index As Integer) As Boolean
+            Get
+                Grow(_Numeric, index, False)
+                Return _Numeric(index)
+            End Get
+            Set(value As Boolean)
+                Grow(_Numeric, index, False)
+                _Numeric(index) = value
+            End Set
+        End Property
+
+        Public Property FldDefaultFillChar(index As Integer) As String
+            Get
+                Grow(_Fill, index, " ")
+                Return _Fill(index)
+            End Get
+            Set(value As String)
+                Grow(_Fill, index, " ")
+                _Fill(index) = If(String.IsNullOrEmpty(value), " ", value)
+            End Set
+        End Property
+
+        ''' <summary>False stops the user from typing into the box.</summary>
+        <DefaultValue(True)>
+        Public Property Editable As Boolean
+            Get
+                Return _Editable
+            End Get
+            Set(value As Boolean)
+                _Editable = value
+                BackColor = If(value, SystemColors.Window, If(BackColorOnUnEditable.IsEmpty, SystemColors.Control, BackColorOnUnEditable))
+            End Set
+        End Property
+
+        Public Property FormattedText As String
+            Get
+                Return Text
+            End Get
+            Set(value As String)
+                Text = value
+            End Set
+        End Property
+
+        ''' <summary>The account number without its delimiters.</summary>
+        Public Property ClipText As String
+            Get
+                If FldCount = 0 Then Return Text
+                Dim clip As New System.Text.StringBuilder
+                Dim pos As Integer = 0
+                For i As Integer = 0 To FldCount - 1
+                    clip.Append(Mid(Text.PadRight(pos + FldLen(i)), pos + 1, FldLen(i)))
+                    pos += FldLen(i) + If(i < FldCount - 1, FldDelimiter(i).Length, 0)
+                Next
+                Return clip.ToString()
+            End Get
+            Set(value As String)
+                Text = If(FldCount = 0, value, FormatAcct(value))
+            End Set
+        End Property
+
+        ''' <summary>Lays a clip text out in the fields, filling what it lacks with each field's fill character.</summary>
+        Public Function FormatAcct(clip As String) As String
+            Dim result As New System.Text.StringBuilder
+            Dim pos As Integer = 0
+            clip = If(clip, "")
+            For i As Integer = 0 To FldCount - 1
+                Dim part As String = If(pos < clip.Length, Mid(clip, pos + 1, FldLen(i)), "")
+                result.Append(part.PadRight(FldLen(i), FldDefaultFillChar(i)(0)))
+                If i < FldCount - 1 Then result.Append(FldDelimiter(i))
+                pos += FldLen(i)
+            Next
+            Return result.ToString()
+        End Function
+
+        ''' <summary>Applies the field layout, showing the preset (or the fill characters).</summary>
+        Public Sub Setup()
+            MaxLength = FormatAcct("").Length
+            Text = FormatAcct(FldPresetAllFields)
+        End Sub
+
+        Public Sub ClearAcctInfo()
+            FldCount = 0
+            _Len.Clear()
+            _Delim.Clear()
+            _Numeric.Clear()
+            _Fill.Clear()
+            FldPresetAllFields = ""
+            Text = ""
+        End Sub
+
+        ''' <summary>The field at a place in the laid-out text, or -1 on a delimiter or past the end.</summary>
+        Private Function FieldAt(position As Integer) As Integer
+            Dim pos As Integer = 0
+            For i As Integer = 0 To FldCount - 1
+                If position >= pos AndAlso position < pos + FldLen(i) Then Return i
+                pos += FldLen(i) + If(i < FldCount - 1, FldDelimiter(i).Length, 0)
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>Typing overwrites the field characters, skipping delimiters; numeric fields take digits only.</summary>
+        Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            If e.Handled OrElse Char.IsControl(e.KeyChar) Then Return
+            e.Handled = True
+            If Not _Editable OrElse FldCount = 0 Then
+                e.Handled = Not _Editable
+                Return
+            End If
+            Dim position As Integer = SelectionStart
+            While position < Text.Length AndAlso FieldAt(position) < 0
+                position += 1
+            End While
+            Dim field As Integer = FieldAt(position)
+            If field < 0 Then Return
+            Dim ok As Boolean = (e.KeyChar = "?"c AndAlso AllowQuestionMark) OrElse Not FldNumeric(field) OrElse Char.IsDigit(e.KeyChar)
+            If Not ok Then Return
+            Text = Text.Substring(0, position) & e.KeyChar & Text.Substring(position + 1)
+            SelectionStart = position + 1
+        End Sub
+    End Class
+End Namespace
