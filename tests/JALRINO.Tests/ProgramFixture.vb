@@ -1,0 +1,87 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Starts the program once for the test run as a user starts it: EntryPoint.main on its own STA
+''' thread, signed on through the command line, with its settings in a fresh folder. Tests then act
+''' on its windows through the UI thread and answer its message boxes.
+''' </summary>
+Public Class ProgramFixture
+    Public Shared ReadOnly DataPath As String = Path.Combine(Path.GetTempPath(), "jalrino-tests-" & Process.GetCurrentProcess().Id)
+    Public Const ApiUrl As String = "http://127.0.0.1:5081"
+
+    Public Sub New()
+        Directory.CreateDirectory(DataPath)
+        Dim typeReady As New ManualResetEventSlim
+        Dim uiThread As New Thread(Sub()
+                                 Dim unused As Form = EntryPoint._mainForm
+                                 typeReady.Set()
+                                 EntryPoint.main({"WEBAPIURL=" & ApiUrl, "DataPath=" & DataPath})
+                             End Sub)
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        typeReady.Wait()
+        WaitFor(Function() EntryPoint._mainForm.IsHandleCreated AndAlso Ui(Function() EntryPoint._mainForm.Visible AndAlso EntryPoint._mainForm.Enabled), 120)
+    End Sub
+
+    Public Shared ReadOnly Property MainWindow As frmMain
+        Get
+            Return EntryPoint._mainForm
+        End Get
+    End Property
+
+    Public Shared Function Ui(Of T)(f As Func(Of T)) As T
+        Return CType(MainWindow.Invoke(f), T)
+    End Function
+
+    Public Shared Sub Ui(a As Action)
+        MainWindow.Invoke(a)
+    End Sub
+
+    ''' <summary>Starts an action that may open a modal dialog, without waiting for it.</summary>
+    Public Shared Sub StartUi(a As Action)
+        MainWindow.BeginInvoke(a)
+    End Sub
+
+    Public Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20)
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do Until condition()
+            If sw.Elapsed.TotalSeconds > seconds Then Throw New TimeoutException("condition not met in " & seconds & " s")
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Waits for the UI thread to finish what is queued before this call.</summary>
+    Public Shared Sub Settle()
+        Ui(Sub() Application.DoEvents())
+    End Sub
+
+    Public Shared Function OpenForm(name As String) As Form
+        Return Ui(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Name = name AndAlso f.Visible))
+    End Function
+
+    ''' <summary>Waits for a message box, presses the button with the given text and returns the message.</summary>
+    Public Shared Function AnswerMessageBox(buttonText As String) As String
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = Ui(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
+                    Return box IsNot Nothing
+                End Function)
+        Return Ui(Function()
+                      Dim text As String = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+                      box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = buttonText).PerformClick()
+                      Return text
+                  End Function)
+    End Function
+
+    ''' <summary>Calls a member that is private to the program's class, as the class itself would.</summary>
+    Public Shared Function CallPrivate(target As Object, name As String, ParamArray args() As Object) As Object
+        Return Ui(Function() target.GetType().InvokeMember(name, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static, Nothing, target, args))
+    End Function
+End Class
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
