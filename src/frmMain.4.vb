@@ -615,6 +615,8 @@ Partial Public Class frmMain
         tsmInspect.Enabled = False
         tsbChange.Enabled = False
         tsmChange.Enabled = False
+        tsbDelete.Enabled = False
+        tsmDelete.Enabled = False
     End Sub
 
 

@@ -195,6 +195,7 @@ Partial Public Class frmMain
             Case "About"
                 EntryPoint.ShowAbout()
             Case "Refresh Grid", "Refresh Grid [F5]"
+                booUpdateRefresh = True
                 cmdRefreshGrid()
             Case "Global Routes"
                 cmdGlobalRoutes()
@@ -271,8 +272,8 @@ Partial Public Class frmMain
                     If result Then
                         ' The data source is detached before TreeNodeSelect reloads the node.
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -306,8 +307,8 @@ Partial Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -326,14 +327,21 @@ Partial Public Class frmMain
                     If recSelected Is Nothing Then
                         Exit Sub
                     End If
+
+                    If MsgBox("Do you really wish to delete " & recSelected.RuleId.ToString.Trim & " ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Confirm Delete") = MsgBoxResult.No Then
+                        FormHolding(False)
+                        Exit Sub
+                    End If
+
+                    DisplayStatus("Deleting...")
                     strResponse = ""
                     Dim result = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfQueueDto)() _
                                     .DeleteSingleRecord(String.Format("/hrwfrules/{0}/{1}", GlobalAPICalls.GetLogonDistrict(), recSelected.RuleId), strResponse)
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -368,8 +376,8 @@ Partial Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -404,8 +412,8 @@ Partial Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -439,8 +447,8 @@ Partial Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -474,8 +482,8 @@ Partial Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -508,8 +516,8 @@ Partial Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                     If result Then
                         qgResults.DataSource = Nothing
-                        DisplayStatus("Record deleted.")
                         TreeNodeSelect(_SelectedTreeNode)
+                        DisplayStatus("Record deleted.")
                     Else
                         MessageBox.Show(strResponse)
                         DisplayStatus("")
@@ -518,7 +526,8 @@ Partial Public Class frmMain
                 Catch ex As Exception
 
                 End Try
-
+            Case Else
+                FormHolding(False)
         End Select
     End Sub
 

@@ -7,11 +7,17 @@ Imports System.Threading
 ''' on its windows through the UI thread and answer its message boxes.
 ''' </summary>
 Public Class ProgramFixture
+    Implements IDisposable
     Public Shared ReadOnly DataPath As String = Path.Combine(Path.GetTempPath(), "jalrino-tests-" & Process.GetCurrentProcess().Id)
     Public Const ApiUrl As String = "http://127.0.0.1:5081"
 
+    Private ReadOnly _Api As Process
+
     Public Sub New()
         Directory.CreateDirectory(DataPath)
+        _Api = Process.Start(New ProcessStartInfo("mono", "HrwfApi.exe Port=" & New Uri(ApiUrl).Port) With {
+            .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False, .RedirectStandardOutput = True})
+        _Api.StandardOutput.ReadLine()
         Dim typeReady As New ManualResetEventSlim
         Dim uiThread As New Thread(Sub()
                                  Dim unused As Form = EntryPoint._mainForm
@@ -23,6 +29,10 @@ Public Class ProgramFixture
         uiThread.Start()
         typeReady.Wait()
         WaitFor(Function() EntryPoint._mainForm.IsHandleCreated AndAlso Ui(Function() EntryPoint._mainForm.Visible AndAlso EntryPoint._mainForm.Enabled), 120)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not _Api.HasExited Then _Api.Kill()
     End Sub
 
     Public Shared ReadOnly Property MainWindow As frmMain
@@ -74,6 +84,36 @@ Public Class ProgramFixture
                       Return text
                   End Function)
     End Function
+
+    ''' <summary>Clicks a toolbar button or menu item as the mouse does: its toolbar's ItemClicked, then its Click.</summary>
+    Public Shared Sub ClickItem(item As ToolStripItem)
+        If Not item.Enabled Then Return
+        If item.Owner IsNot Nothing Then GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item.Owner, {New ToolStripItemClickedEventArgs(item)})
+        GetType(ToolStripItem).GetMethod("HandleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item, {1, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Clicks a node of the main window's tree.</summary>
+    Public Shared Sub ClickNode(name As String)
+        Ui(Sub()
+               Dim node As TreeNode = MainWindow.treeMain.Nodes.Find(name, True).Single()
+               MainWindow.treeMain.SelectedNode = node
+               GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+                   Invoke(MainWindow.treeMain, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+           End Sub)
+    End Sub
+
+    ''' <summary>Selects a row of the main grid, as a click on it does.</summary>
+    Public Shared Sub SelectRow(row As Integer)
+        Ui(Sub()
+               MainWindow.qgResults.CurrentCell = MainWindow.qgResults(1, row)
+               MainWindow.qgResults.Rows(row).Selected = True
+           End Sub)
+    End Sub
+
+    ''' <summary>Selects the main grid's row whose id (column 1) is the given one.</summary>
+    Public Shared Sub SelectRecord(id As String)
+        SelectRow(Ui(Function() MainWindow.qgResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value).Trim() = id).Index))
+    End Sub
 
     ''' <summary>Calls a member that is private to the program's class, as the class itself would.</summary>
     Public Shared Function CallPrivate(target As Object, name As String, ParamArray args() As Object) As Object
