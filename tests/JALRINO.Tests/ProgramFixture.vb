@@ -9,7 +9,15 @@ Imports System.Threading
 Public Class ProgramFixture
     Implements IDisposable
     Public Shared ReadOnly DataPath As String = Path.Combine(Path.GetTempPath(), "jalrino-tests-" & Process.GetCurrentProcess().Id)
-    Public Const ApiUrl As String = "http://127.0.0.1:5081"
+    ''' <summary>The API stand-in's address: a port free on this machine, so test runs can go side by side.</summary>
+    Public Shared ReadOnly ApiUrl As String = "http://127.0.0.1:" & FreePort()
+
+    Private Shared Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+    End Function
 
     Private ReadOnly _Api As Process
 
