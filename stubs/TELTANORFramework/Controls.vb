@@ -153,6 +153,18 @@ Namespace TELTANORSystem.GUI.Controls
             Return file
         End Function
 
+        ''' <summary>
+        ''' Mono's grid can be asked to paint while its rows or columns are being rebuilt (the program
+        ''' pumps messages from selection events); that paint is dropped and the grid painted again.
+        ''' </summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            Try
+                MyBase.OnPaint(e)
+            Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is ArgumentOutOfRangeException
+                Invalidate()
+            End Try
+        End Sub
+
         Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
             MyBase.OnCellValidating(e)
             Dim cancel As Boolean = e.Cancel

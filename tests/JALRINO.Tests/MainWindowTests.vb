@@ -8,6 +8,7 @@ Imports TELTANORNetRestClients.DTO.HRSPay
 ''' <summary>The main window's own jobs, against the HR workflow API stand-in.</summary>
 <Collection("Program")>
 Public Class MainWindowTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub TreeListsEachCategoryWithItsHeadersAndTheRootClearsIt()

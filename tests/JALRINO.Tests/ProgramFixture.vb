@@ -133,3 +133,20 @@ End Class
 Public Class ProgramCollection
     Implements ICollectionFixture(Of ProgramFixture)
 End Class
+
+''' <summary>Fails a test after which the running program logged an error it did not handle.</summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Private ReadOnly _LogBefore As String = ProgramLog()
+
+    Private Shared Function ProgramLog() As String
+        Dim log As String = Path.Combine(ProgramFixture.DataPath, "HRCLERK", "exceptions.log")
+        Return If(File.Exists(log), File.ReadAllText(log), "")
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim logged As String = ProgramLog().Substring(_LogBefore.Length)
+        Assert.True(logged = "", "The program logged: " & logged)
+    End Sub
+End Class

@@ -5,6 +5,7 @@ Imports TELTANORSystem.TELTANORNetBase
 ''' <summary>The start-up, from EntryPoint.main to the main window, and the rules it rests on.</summary>
 <Collection("Program")>
 Public Class StartupTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub StartsToTheMainWindowWithTheUsersYearOfDistricts()
