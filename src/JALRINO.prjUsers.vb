@@ -158,7 +158,6 @@ Partial Friend Class frmUserData
 			If ShouldNavigate() Then
 				' We can do the last operation
 				Me.__bindingSource.MoveLast()
-				' _IsBusy is cleared only on this path, after the move.
 				_IsBusy = False
 
 			End If
@@ -217,12 +216,14 @@ Partial Friend Class frmUserData
 								   "Save Dialog")
 					Case MsgBoxResult.Yes
 						' Save data here
+						_IsBusy = False
 						Return SaveData()
 					Case MsgBoxResult.No
 						' Exchanging must be handled by other procedures.
 						Return True
 
 					Case Else	' Cancel here
+						_IsBusy = False
 						Return False
 
 				End Select

@@ -94,18 +94,18 @@ Partial Friend Class frmUserData
                 .HrwfUserGroup.Clear()
 
                 For i = 0 To qgGroups.RowCount - 1
+                    .HrwfUserGroup.Add(New HrwfUserGroupForCreationDto())
                     If qgGroups.Item(0, i).Value IsNot Nothing AndAlso qgGroups.Item(0, i).Value.ToString() <> "" Then
-                        .HrwfUserGroup.Add(New HrwfUserGroupForCreationDto())
                         ' PadLeft(1, " "c) changes only an empty string: "" becomes " ", while
                         ' "G1" stays "G1". A blank queue cell is therefore sent as a single space.
                         .HrwfUserGroup(i).GroupId = qgGroups.Item(0, i).Value.ToString().PadLeft(1, " "c)
-                        ' Group flag cells 1, 3, 4 and 5 are converted from text with CBool, so
-                        ' they must hold text such as "True" or "False".
-                        .HrwfUserGroup(i).MiscFlag01 = CBool(qgGroups.Item(1, i).Value.ToString())
+                        ' Group flag cells 1, 3, 4 and 5 are sent as ticked or not; a cell never
+                        ' ticked holds no value and is sent as False.
+                        .HrwfUserGroup(i).MiscFlag01 = Equals(qgGroups.Item(1, i).Value, True)
                         .HrwfUserGroup(i).QueueId = qgGroups.Item(2, i).Value.ToString().PadLeft(1, " "c)
-                        .HrwfUserGroup(i).MiscFlag02 = CBool(qgGroups.Item(3, i).Value.ToString())
-                        .HrwfUserGroup(i).MiscFlag03 = CBool(qgGroups.Item(4, i).Value.ToString())
-                        .HrwfUserGroup(i).MiscFlag04 = CBool(qgGroups.Item(5, i).Value.ToString())
+                        .HrwfUserGroup(i).MiscFlag02 = Equals(qgGroups.Item(3, i).Value, True)
+                        .HrwfUserGroup(i).MiscFlag03 = Equals(qgGroups.Item(4, i).Value, True)
+                        .HrwfUserGroup(i).MiscFlag04 = Equals(qgGroups.Item(5, i).Value, True)
                         .HrwfUserGroup(i).MiscFlag05 = " "
                         .HrwfUserGroup(i).MiscFlag06 = " "
                         .HrwfUserGroup(i).MiscFlag07 = " "
@@ -118,13 +118,15 @@ Partial Friend Class frmUserData
                         .HrwfUserGroup(i).SeqNo = (i + 1).ToString()
                     End If
                 Next
+                ' The entries of skipped rows are dropped, so each entry above matched its grid row.
+                .HrwfUserGroup.RemoveAll(Function(g) g.GroupId Is Nothing)
 
             End With
 
             utf.HrwfQueueUser.Clear()
             For i = 0 To qgQueues.RowCount - 1
+                utf.HrwfQueueUser.Add(New HrwfQueueUserUForCreationDto())
                 If qgQueues.Item(0, i).Value IsNot Nothing AndAlso qgQueues.Item(0, i).Value.ToString() <> "" Then
-                    utf.HrwfQueueUser.Add(New HrwfQueueUserUForCreationDto())
                     utf.HrwfQueueUser(i).QueueId = qgQueues.Item(0, i).Value.ToString().PadLeft(1, " "c)
                     ' Queue grid flags are sent as padded text, not converted to Boolean like the
                     ' group grid flags.
@@ -141,6 +143,7 @@ Partial Friend Class frmUserData
                     utf.HrwfQueueUser(i).Rfu = " "
                 End If
             Next
+            utf.HrwfQueueUser.RemoveAll(Function(q) q.QueueId Is Nothing)
 
             If utf Is Nothing Then
                 DisplayStatus("Error setting up data to add")
@@ -188,11 +191,11 @@ Partial Friend Class frmUserData
 
                 .HrwfUserGroup.Clear()
                 For i = 0 To qgGroups.RowCount - 1
+                    .HrwfUserGroup.Add(New HrwfUserGroupForUpdateDto())
                     If qgGroups.Item(0, i).Value IsNot Nothing AndAlso qgGroups.Item(0, i).Value.ToString() <> "" Then
-                        .HrwfUserGroup.Add(New HrwfUserGroupForUpdateDto())
                         .HrwfUserGroup(i).GroupId = qgGroups.Item(0, i).Value.ToString().PadLeft(1, " "c)
                         ' In update mode, a group flag cell that cannot be converted to Boolean is
-                        ' sent as False. In add mode the bare CBool calls have no such fallback.
+                        ' sent as False.
                         Try
                             .HrwfUserGroup(i).MiscFlag01 = CBool(qgGroups.Item(1, i).Value.ToString())
                         Catch ex As Exception
@@ -224,13 +227,14 @@ Partial Friend Class frmUserData
                         .HrwfUserGroup(i).SeqNo = (i + 1).ToString()
                     End If
                 Next
+                .HrwfUserGroup.RemoveAll(Function(g) g.GroupId Is Nothing)
 
             End With
             utf.HrwfQueueUser.Clear()
             Dim j As Integer
             For j = 0 To qgQueues.RowCount - 1
+                utf.HrwfQueueUser.Add(New HrwfQueueUserUForUpdateDto())
                 If qgQueues.Item(0, j).Value IsNot Nothing AndAlso qgQueues.Item(0, j).Value.ToString() <> "" Then
-                    utf.HrwfQueueUser.Add(New HrwfQueueUserUForUpdateDto())
                     utf.HrwfQueueUser(j).QueueId = qgQueues.Item(0, j).Value.ToString().PadLeft(1, " "c)
                     utf.HrwfQueueUser(j).MiscFlag01 = qgQueues.Item(1, j).Value.ToString().PadLeft(1, " "c)
                     utf.HrwfQueueUser(j).MiscFlag02 = qgQueues.Item(2, j).Value.ToString().PadLeft(1, " "c)
@@ -245,6 +249,7 @@ Partial Friend Class frmUserData
                     utf.HrwfQueueUser(j).Rfu = " "
                 End If
             Next
+            utf.HrwfQueueUser.RemoveAll(Function(q) q.QueueId Is Nothing)
 
             If utf Is Nothing Then
                 DisplayStatus("Error setting up data to update")

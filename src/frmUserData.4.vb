@@ -140,7 +140,7 @@ Partial Friend Class frmUserData
         End With
       End If
       'Bind update value
-      If _MyMode <> DATA_FORM_MODE.DFM_CHG Then
+      If _MyMode = DATA_FORM_MODE.DFM_ADD Then
         Me.cboUser.DataBindings.Add(New System.Windows.Forms.Binding("SelectedValue", __bindingSource, "UserId", True))
         Me.cboNotifyMethod.DataBindings.Add(New System.Windows.Forms.Binding("SelectedValue", __bindingSource, "MiscFlag02", True))
         Me.txtNotifyAddress.DataBindings.Add(New System.Windows.Forms.Binding("Text", __bindingSource, "Email", True))
@@ -174,8 +174,6 @@ Partial Friend Class frmUserData
           _DTGridGroup.Columns.Add("Sequence")
         End If
         Dim newrow As DataRow
-        ' TryCast yields Nothing when Current is not a creation DTO; the loop below then throws,
-        ' and the outer Catch leaves both grids unbound with no message.
         Dim newUser = TryCast(__bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfUserForCreationDto)
         For Each rule As TELTANORNetRestClients.DTO.HRSPay.HrwfUserGroupForCreationDto In newUser.HrwfUserGroup
           newrow = _DTGridGroup.NewRow()
@@ -193,7 +191,7 @@ Partial Friend Class frmUserData
         ' change mode leaves rows in DTO order.
         _DTGridGroup.DefaultView.Sort = "Sequence asc"
         qgGroups.DataSource = _DTGridGroup
-        qgGroups.RemoveRow(0)
+        If qgGroups.RowCount > 1 AndAlso (qgGroups(0, 0).Value Is Nothing OrElse qgGroups(0, 0).Value.ToString() = "") Then qgGroups.RemoveRow(0)
 
 
         ' Queue flags stay untyped (String), so each combo column's "Value" entries must match
@@ -215,7 +213,7 @@ Partial Friend Class frmUserData
           _DTGridQueue.Rows.Add(newrow)
         Next
         qgQueues.DataSource = _DTGridQueue
-        qgQueues.RemoveRow(0)
+        If qgQueues.RowCount > 1 AndAlso (qgQueues(0, 0).Value Is Nothing OrElse qgQueues(0, 0).Value.ToString() = "") Then qgQueues.RemoveRow(0)
       Else
         ' MapRecordToUpdateDTO builds the update DTO from the current record; every edit in change
         ' mode lands on this separate binding source.

@@ -112,8 +112,13 @@ Namespace TELTANORSystem.GUI.Controls
             If RowIndex > 0 Then GoToRow(RowIndex - 1)
         End Sub
 
+        ''' <summary>Removes a row; on a bound grid, its record leaves the list (Mono's grid would drop only the row).</summary>
         Public Sub RemoveRow(row As Integer)
-            Rows.RemoveAt(row)
+            If DataSource IsNot Nothing Then
+                CType(BindingContext(DataSource, DataMember), CurrencyManager).RemoveAt(row)
+            Else
+                Rows.RemoveAt(row)
+            End If
             RaiseEvent Dirty("RemoveRow")
         End Sub
 
@@ -176,8 +181,25 @@ Namespace TELTANORSystem.GUI.Controls
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
 
+        ''' <summary>
+        ''' On a bound grid, entering the row for new records adds a record to the list and moves to
+        ''' it (Mono's grid keeps it pending and loses count of its rows). Mono also enters that row
+        ''' while the list gains a record the grid has no row for yet (a bound table being refilled):
+        ''' no user adds a row there.
+        ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            MyBase.OnUserAddedRow(e)
+            If DataSource Is Nothing Then
+                MyBase.OnUserAddedRow(e)
+            Else
+                Dim manager As CurrencyManager = CType(BindingContext(DataSource, DataMember), CurrencyManager)
+                If manager.Count > Rows.Count - 1 Then Return
+                Dim list As IBindingList = CType(manager.List, IBindingList)
+                Dim item As Object = list.AddNew()
+                If TypeOf item Is IEditableObject Then CType(item, IEditableObject).EndEdit()
+                If TypeOf list Is ICancelAddNew Then CType(list, ICancelAddNew).EndNew(list.IndexOf(item))
+                manager.Refresh()
+                manager.Position = list.IndexOf(item)
+            End If
             RaiseEvent Dirty("UserAddedRow")
         End Sub
 
@@ -218,6 +240,17 @@ Namespace TELTANORSystem.GUI.Controls
                 Enabled = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' With nothing chosen, a bound text property gets Nothing, as on .NET: Mono's Binding
+        ''' would write DBNull, fail and cancel the validation (and with it the form's closing).
+        ''' </summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            For Each b As Binding In DataBindings
+                If b.DataSourceNullValue Is DBNull.Value Then b.DataSourceNullValue = Nothing
+            Next
+            MyBase.OnValidating(e)
+        End Sub
 
         ''' <summary>Empties the list, unbinding it first.</summary>
         Public Sub Clear()
