@@ -176,7 +176,18 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), cancel)
         End Sub
 
+        ''' <summary>
+        ''' A combo cell keeps the value of the item chosen in it, as on .NET (Mono's grid commits the
+        ''' item's displayed text).
+        ''' </summary>
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            Dim box As ComboBox = TryCast(EditingControl, ComboBox)
+            If box IsNot Nothing AndAlso box.ValueMember <> "" AndAlso box.SelectedIndex >= 0 AndAlso CurrentCell IsNot Nothing _
+                AndAlso CurrentCell.RowIndex = e.RowIndex AndAlso CurrentCell.ColumnIndex = e.ColumnIndex _
+                AndAlso TypeOf CurrentCell.Value Is String AndAlso CStr(CurrentCell.Value) = box.Text AndAlso Not Equals(CurrentCell.Value, box.SelectedValue) Then
+                CurrentCell.Value = box.SelectedValue
+                Return
+            End If
             MyBase.OnCellValueChanged(e)
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
@@ -185,14 +196,20 @@ Namespace TELTANORSystem.GUI.Controls
         ''' On a bound grid, entering the row for new records adds a record to the list and moves to
         ''' it (Mono's grid keeps it pending and loses count of its rows). Mono also enters that row
         ''' while the list gains a record the grid has no row for yet (a bound table being refilled):
-        ''' no user adds a row there.
+        ''' no user adds a row there, and the grid goes to the list's current record once it has it.
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             If DataSource Is Nothing Then
                 MyBase.OnUserAddedRow(e)
             Else
                 Dim manager As CurrencyManager = CType(BindingContext(DataSource, DataMember), CurrencyManager)
-                If manager.Count > Rows.Count - 1 Then Return
+                If manager.Count > Rows.Count - 1 Then
+                    If IsHandleCreated Then BeginInvoke(New MethodInvoker(
+                        Sub()
+                            If CurrentCell IsNot Nothing AndAlso CurrentCell.RowIndex = NewRowIndex AndAlso manager.Position >= 0 AndAlso manager.Position < Rows.Count - 1 Then CurrentCell = Me(CurrentCell.ColumnIndex, manager.Position)
+                        End Sub))
+                    Return
+                End If
                 Dim list As IBindingList = CType(manager.List, IBindingList)
                 Dim item As Object = list.AddNew()
                 If TypeOf item Is IEditableObject Then CType(item, IEditableObject).EndEdit()

@@ -52,16 +52,19 @@ Public Class UserFormTests
                    ClickItem(form.tsbDelete2)
                    form.qgQueues(0, 0).Value = ""
                End Sub)
-            AddRow(form.qgQueues, "APPRQ", "Y", "N", "Y", "A")
             Assert.Equal({"PAYROLL|False|PAYQ|False|False|False", "HRSTAFF|True|HRQ|False|False|False"}, Rows(form.qgGroups))
             Ui(Sub() ClickItem(form.tsbSave))
             Assert.Equal("Update Successful", Ui(Function() form.tslUser.Text))
+            ' The grids were reloaded with the saved user; a row added now goes with the next save.
+            AddRow(form.qgQueues, "PAYQ", "N", "D", "N", "N")
+            Ui(Sub() ClickItem(form.tsbSave))
+            Assert.Equal("Update Successful", Ui(Function() form.tslUser.Text))
 
-            ' The queue row left blank is not sent.
+            ' The queue row left blank was not sent.
             Dim saved As HrwfUserDto = ApiUser("FOSTER")
             Assert.Equal({"W", "fay.foster@lakeside.example", "True"}, {saved.MiscFlag02, saved.Email, saved.MiscFlag04.ToString()})
             Assert.Equal({"PAYROLL 1 PAYQ False", "HRSTAFF 2 HRQ True"}, saved.HrwfUserGroup.Select(Function(g) g.GroupId & " " & g.SeqNo & " " & g.QueueId & " " & g.MiscFlag01).ToArray())
-            Assert.Equal({"APPRQ Y N Y A"}, saved.HrwfQueueUser.Select(Function(q) String.Join(" ", q.QueueId, q.MiscFlag01, q.MiscFlag02, q.MiscFlag03, q.MiscFlag04)).ToArray())
+            Assert.Equal({"APPRQ Y N Y A", "PAYQ N D N N"}, saved.HrwfQueueUser.Select(Function(q) String.Join(" ", q.QueueId, q.MiscFlag01, q.MiscFlag02, q.MiscFlag03, q.MiscFlag04)).ToArray())
             Assert.Equal("W", Ui(Function() CStr(MainWindow.qgResults.Rows(MainWindow.qgResults.RowIndex).Cells("MiscFlag02").Value)))
         Finally
             CloseForm(form)
@@ -275,7 +278,7 @@ Public Class UserFormTests
         Return list.FirstOrDefault(Function(u) u.UserId = id)
     End Function
 
-    ''' <summary>Adds a user of the tests' own: in groups HRSTAFF and PAYROLL, queues HRQ and PAYQ.</summary>
+    ''' <summary>Adds a user of the tests' own: in groups HRSTAFF and PAYROLL, queues HRQ, PAYQ and APPRQ.</summary>
     Private Shared Sub CreateUser(id As String)
         Dim added As HrwfUserDto = Nothing
         Dim user As New HrwfUserForCreationDto With {.UserId = id, .Name = id, .MiscFlag02 = "E", .Email = "old@x.example", .MiscFlag07 = True}
@@ -283,6 +286,7 @@ Public Class UserFormTests
         user.HrwfUserGroup.Add(New HrwfUserGroupForCreationDto With {.GroupId = "PAYROLL", .QueueId = "PAYQ", .SeqNo = "2"})
         user.HrwfQueueUser.Add(New HrwfQueueUserUForCreationDto With {.QueueId = "HRQ", .MiscFlag01 = "Y", .MiscFlag02 = "@", .MiscFlag03 = "Y", .MiscFlag04 = "N"})
         user.HrwfQueueUser.Add(New HrwfQueueUserUForCreationDto With {.QueueId = "PAYQ", .MiscFlag01 = "N", .MiscFlag02 = "D", .MiscFlag03 = "N", .MiscFlag04 = "N"})
+        user.HrwfQueueUser.Add(New HrwfQueueUserUForCreationDto With {.QueueId = "APPRQ", .MiscFlag01 = "Y", .MiscFlag02 = "N", .MiscFlag03 = "Y", .MiscFlag04 = "A"})
         Assert.True(New WebApiSyncCalls(Of HrwfUserDto)().AddSingleRecord("/hrwfusers/1", added, "", user))
     End Sub
 
