@@ -269,7 +269,7 @@ Public Class UserFormTests
     End Sub
 
     Private Shared Function MainRowId() As String
-        Return Ui(Function() CStr(MainWindow.qgResults.Rows(MainWindow.qgResults.RowIndex).Cells(1).Value).Trim())
+        Return Ui(Function() If(MainWindow.qgResults.RowIndex < 0, "", CStr(MainWindow.qgResults.Rows(MainWindow.qgResults.RowIndex).Cells(1).Value).Trim()))
     End Function
 
     Private Shared Function ApiUser(id As String) As HrwfUserDto
