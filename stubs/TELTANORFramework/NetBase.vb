@@ -569,8 +569,10 @@ Namespace TELTANORSystem.TELTANORNetBase
             Dim folder As String = Path.Combine(TELTANORPathDataQCCUser, "Prints")
             Directory.CreateDirectory(folder)
             Dim file As String = Path.Combine(folder, form.Name & "-" & Now.ToString("yyyyMMdd-HHmmss-fff") & ".png")
-            Using bmp As New Bitmap(Math.Max(1, form.Width), Math.Max(1, form.Height))
-                form.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            ' The image is taken from the screen: Mono's DrawToBitmap draws no child controls.
+            form.Refresh()
+            Using bmp As New Bitmap(Math.Max(1, form.ClientSize.Width), Math.Max(1, form.ClientSize.Height)), g As Graphics = Graphics.FromImage(bmp)
+                g.CopyFromScreen(form.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
                 bmp.Save(file, Imaging.ImageFormat.Png)
             End Using
             Return file
