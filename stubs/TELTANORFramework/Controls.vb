@@ -117,12 +117,40 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent Dirty("RemoveRow")
         End Sub
 
+        Private _Table As DataTable
+
+        ''' <summary>
+        ''' A DataTable given as data source is shown as the grid's own rows, in the order of its default
+        ''' view, each time it is given: Mono's grid, bound to a table, throws when a new row is edited and
+        ''' does not follow rows cleared, added or removed.
+        ''' </summary>
+        Public Shadows Property DataSource As Object
+            Get
+                Return If(_Table, MyBase.DataSource)
+            End Get
+            Set(value As Object)
+                _Table = TryCast(value, DataTable)
+                MyBase.DataSource = If(_Table Is Nothing, value, Nothing)
+                If _Table Is Nothing Then Return
+                For i As Integer = Rows.Count - 1 To 0 Step -1
+                    If Not Rows(i).IsNewRow Then Rows.RemoveAt(i)
+                Next
+                For Each record As DataRowView In _Table.DefaultView
+                    Dim row As DataGridViewRow = Rows(Rows.Add())
+                    For Each column As DataGridViewColumn In Columns
+                        If _Table.Columns.Contains(column.DataPropertyName) Then row.Cells(column.Index).Value = record(column.DataPropertyName)
+                    Next
+                Next
+            End Set
+        End Property
+
         ''' <summary>Empties the grid: the rows of a bound table, or the grid's own rows.</summary>
         Public Sub ClearGrid()
             Dim table As DataTable = TryCast(DataSource, DataTable)
             If table Is Nothing AndAlso TypeOf DataSource Is DataView Then table = CType(DataSource, DataView).Table
             If table IsNot Nothing Then
                 table.Rows.Clear()
+                If table Is _Table Then DataSource = table
             ElseIf DataSource IsNot Nothing Then
                 DataSource = Nothing
             Else
@@ -153,10 +181,58 @@ Namespace TELTANORSystem.GUI.Controls
             Return file
         End Function
 
+        ''' <summary>
+        ''' Mono's grid can be asked to paint while its rows or columns are being rebuilt (the program
+        ''' pumps messages from selection events); that paint is dropped and the grid painted again.
+        ''' </summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            Try
+                MyBase.OnPaint(e)
+            Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is ArgumentOutOfRangeException
+                Invalidate()
+            End Try
+        End Sub
+
         Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
             MyBase.OnCellValidating(e)
             Dim cancel As Boolean = e.Cancel
             RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), cancel)
+        End Sub
+
+        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
+            KeepItemValues(e.RowIndex)
+            MyBase.OnCellEndEdit(e)
+        End Sub
+
+        ''' <summary>
+        ''' Combo cells keep the value of the item picked, as on .NET; Mono's keep the item's text. A new
+        ''' row's cells read empty until Mono has added the row, so that row is done when the next one starts.
+        ''' </summary>
+        Private Sub KeepItemValues(row As Integer)
+            If row < 0 OrElse row >= Rows.Count Then Return
+            For Each column As DataGridViewComboBoxColumn In Columns.OfType(Of DataGridViewComboBoxColumn)()
+                Dim cell As DataGridViewCell = Rows(row).Cells(column.Index)
+                Dim item As Object = If(cell.Value Is Nothing OrElse IsDBNull(cell.Value), Nothing, ItemOf(column, column.DisplayMember, cell.Value.ToString()))
+                If item IsNot Nothing Then cell.Value = TypeDescriptor.GetProperties(item)(column.ValueMember).GetValue(item)
+            Next
+        End Sub
+
+        ''' <summary>The item of a combo column's list whose member reads as the text given, or Nothing.</summary>
+        Private Shared Function ItemOf(column As DataGridViewComboBoxColumn, member As String, text As String) As Object
+            If column.DataSource Is Nothing OrElse column.ValueMember = "" Then Return Nothing
+            Return If(TryCast(column.DataSource, IListSource)?.GetList(), CType(column.DataSource, IList)).Cast(Of Object).
+                FirstOrDefault(Function(i) Convert.ToString(TypeDescriptor.GetProperties(i)(member).GetValue(i)) = text)
+        End Function
+
+        ''' <summary>A combo cell shows its item's text, as on .NET (Mono shows the value); a value with no item shows blank.</summary>
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            Dim column As DataGridViewComboBoxColumn = If(e.ColumnIndex < 0, Nothing, TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn))
+            If column IsNot Nothing AndAlso column.DataSource IsNot Nothing AndAlso column.ValueMember <> "" AndAlso e.Value IsNot Nothing Then
+                Dim item As Object = ItemOf(column, column.ValueMember, e.Value.ToString())
+                e.Value = If(item Is Nothing, "", TypeDescriptor.GetProperties(item)(column.DisplayMember).GetValue(item))
+                e.FormattingApplied = True
+            End If
+            MyBase.OnCellFormatting(e)
         End Sub
 
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
@@ -165,6 +241,7 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
 
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            KeepItemValues(Rows.Count - 2)
             MyBase.OnUserAddedRow(e)
             RaiseEvent Dirty("UserAddedRow")
         End Sub
@@ -176,6 +253,8 @@ Namespace TELTANORSystem.GUI.Controls
 
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
+            ' Mono opens a combo cell on no item, which would blank the cell; it opens on the cell's item.
+            If TypeOf e.Control Is ComboBox AndAlso CType(e.Control, ComboBox).DataSource IsNot Nothing Then CType(e.Control, ComboBox).SelectedValue = Convert.ToString(CurrentCell.Value)
             Dim box As TextBox = TryCast(e.Control, TextBox)
             RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
         End Sub
@@ -195,6 +274,14 @@ Namespace TELTANORSystem.GUI.Controls
         Public Property GrowToFit As TELTANORControlGrowToFitSpecs
         Public Property HasAssociateLabel As Boolean
         Public Property IsMasterFile As Boolean
+
+        ''' <summary>
+        ''' With no item chosen, a binding writes Nothing into a property of its source, as .NET does for
+        ''' a reference type; Mono writes DBNull, which fails, so the combo fails validation and no form closes.
+        ''' </summary>
+        Public Sub New()
+            AddHandler DataBindings.CollectionChanged, Sub(sender, e) If e.Action = CollectionChangeAction.Add Then CType(e.Element, Binding).DataSourceNullValue = Nothing
+        End Sub
 
         ''' <summary>False stops the user from changing the choice.</summary>
         <DefaultValue(True)>
