@@ -15,8 +15,8 @@ Partial Class frmGroupData
     Private Sub BindData()
         Try
             ' Bind the cboPeers data control to the source
-            ' Only bind if the form is add or edit mode
-            If _MyMode <> TELTANOREnumerations.DATA_FORM_MODE.VIEW_MODE Then
+            ' Only bind if the form is inspect or edit mode
+            If _MyMode <> TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
                 With cboPeers
                     .DataSource = __bindingSource
                     .DisplayMember = "GroupId"
@@ -27,8 +27,8 @@ Partial Class frmGroupData
                 End With
             End If
 
-            ' Bind directly to the record source only in view mode.
-            If _MyMode <> TELTANOREnumerations.DATA_FORM_MODE.EDIT_MODE AndAlso _MyMode <> TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
+            ' Bind directly to the record source only in add mode.
+            If _MyMode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
                 ' Bind the group data controls that require a record source
                 txtGroup.DataBindings.Add(New Binding("Text", __bindingSource, "GroupID", True))
                 txtName.DataBindings.Add(New Binding("Text", __bindingSource, "Name", True))
@@ -50,7 +50,7 @@ Partial Class frmGroupData
                     _DTGridUser.Columns.Add("MiscFlag02", GetType(Boolean))
                     _DTGridUser.Columns.Add("MiscFlag03", GetType(Boolean))
                     _DTGridUser.Columns.Add("MiscFlag04", GetType(Boolean))
-                    _DTGridUser.Columns.Add("Sequence")
+                    _DTGridUser.Columns.Add("Sequence", GetType(Integer))
                 End If
                 ' Add the row
                 Dim _tmpRow As DataRow
@@ -703,7 +703,7 @@ Partial Class frmGroupData
     Private Sub tsbSaveClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbSaveClose.Click, tsmSaveClose.Click
         _SaveClose = True
         If ValidateFields() Then
-            SaveData()
+            If SaveData() Then CloseForm(sender)
         Else
             _SaveClose = False
         End If

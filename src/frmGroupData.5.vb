@@ -202,7 +202,7 @@ Partial Class frmGroupData
         _DTGridUser.Rows.Clear()
         For Each element In record.HrwfUserGroup
             row = _DTGridUser.NewRow
-            row.Item("UserID") = element.UserId
+            row.Item("UserID") = element.UserId.TrimEnd()
             row.Item("MiscFlag01") = element.MiscFlag01
             row.Item("QueueId") = element.QueueId
             row.Item("MiscFlag02") = element.MiscFlag02
