@@ -254,7 +254,7 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
             ' Mono opens a combo cell on no item, which would blank the cell; it opens on the cell's item.
-            If TypeOf e.Control Is ComboBox AndAlso CType(e.Control, ComboBox).DataSource IsNot Nothing Then CType(e.Control, ComboBox).SelectedValue = Convert.ToString(CurrentCell.Value)
+            If TypeOf e.Control Is ComboBox AndAlso CType(e.Control, ComboBox).DataSource IsNot Nothing AndAlso Convert.ToString(CurrentCell.Value) <> "" Then CType(e.Control, ComboBox).SelectedValue = CurrentCell.Value
             Dim box As TextBox = TryCast(e.Control, TextBox)
             RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
         End Sub
