@@ -14,6 +14,44 @@ Partial Public Class frmAssociationsData
         ReadOnly Property SortKeyType() As Type
     End Interface
 
+    ''' <summary>
+    ''' One association type of cboTypes. AssociationTypeValue is what the record and the URLs
+    ''' carry; AssociationTypeDisplay names the Id property of the records of that type.
+    ''' </summary>
+    Private Class AssociationTypeInfo
+        Implements IAssociationTypeInfo
+        Public Property AssociationTypeId As String Implements IAssociationTypeInfo.AssociationTypeId
+        Public Property AssociationTypeName As String Implements IAssociationTypeInfo.AssociationTypeName
+        Public Property AssociationTypeValue As String Implements IAssociationTypeInfo.AssociationTypeValue
+        Public Property AssociationTypeDisplay As String Implements IAssociationTypeInfo.AssociationTypeDisplay
+
+        ''' <summary>The records of this type in the logon district, from the API (Nothing when the call fails).</summary>
+        Public Function GetData() As IEnumerable Implements IAssociationTypeInfo.GetData
+            Dim args As Object() = {String.Format("/hrwf{0}s/{1}", AssociationTypeValue.ToLower(), GlobalAPICalls.GetLogonDistrict()), Nothing, ""}
+            Dim clsRestCalls As Object = Activator.CreateInstance(GetType(TELTANORNetRestClients.WebApiSyncCalls(Of )).MakeGenericType(DomainType))
+            clsRestCalls.GetType().GetMethod("GetListOfRecords").Invoke(clsRestCalls, args)
+            Return CType(args(1), IEnumerable)
+        End Function
+
+        Public ReadOnly Property DomainType As Type Implements IAssociationTypeInfo.DomainType
+            Get
+                Return GetType(TELTANORNetRestClients.DTO.HRSPay.HrwfUserDto).Assembly.GetType("TELTANORNetRestClients.DTO.HRSPay.Hrwf" & StrConv(AssociationTypeValue, VbStrConv.ProperCase) & "Dto")
+            End Get
+        End Property
+
+        Public ReadOnly Property ReturnType As Type Implements IAssociationTypeInfo.ReturnType
+            Get
+                Return GetType(List(Of )).MakeGenericType(DomainType)
+            End Get
+        End Property
+
+        Public ReadOnly Property SortKeyType As Type Implements IAssociationTypeInfo.SortKeyType
+            Get
+                Return GetType(String)
+            End Get
+        End Property
+    End Class
+
 #Region " Private Variables "
     ''' <summary>
     ''' The form starts in inspect mode until SetFormMode reads the main form's program mode.
@@ -64,12 +102,12 @@ Partial Public Class frmAssociationsData
             Dim result As MsgBoxResult = MsgBox("You have unsaved changes on this screen. Do you want to save them before closing?", _
                 MsgBoxStyle.Question + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.OkCancel, "Save Dialog")
 
-            ' Yes and Cancel both cancel this close. On Yes, save-and-close calls Close again only
-            ' if the save succeeds. On Cancel the form stays open with its edits.
+            ' Cancel cancels this close, and so does Yes when the save fails. On Cancel the form
+            ' stays open with its edits.
             e.Cancel = Not (result = MsgBoxResult.No)
 
             If result = MsgBoxResult.Yes Then
-                tsbSaveClose_Click(sender, EventArgs.Empty)
+                e.Cancel = Not SaveData()
             End If
         End If
 
@@ -100,7 +138,7 @@ Partial Public Class frmAssociationsData
     Private Sub __bindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles __bindingSource.CurrentChanged
         ' Moving to another row reloads the controls. Dirty is cleared after DisplayData, so the
         ' values the reload sets are not counted as edits.
-        If __mode = DATA_FORM_MODE.DATAMODECHANGE Then
+        If __mode <> DATA_FORM_MODE.DATAMODEADD Then
             DisplayStatus(String.Empty)
             DisplayData()
             __isDirty = False
@@ -111,6 +149,11 @@ Partial Public Class frmAssociationsData
         If __mode = DATA_FORM_MODE.DATAMODECHANGE Then
             __isDirty = True
         End If
+    End Sub
+
+    Private Sub cmbFlags_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cmbSuperUser.SelectionChangeCommitted, cmbDisplayChangeLog.SelectionChangeCommitted, cmbChangeAuthority.SelectionChangeCommitted, cmbDeleteAuthority.SelectionChangeCommitted
+        ' The flag combos are not bound, so a flag the user picks in change mode marks the form dirty here.
+        If __mode = DATA_FORM_MODE.DATAMODECHANGE Then __isDirty = True
     End Sub
 
     Private Sub cboPeers_Format(sender As Object, e As ListControlConvertEventArgs) Handles cboPeers.Format
@@ -473,7 +516,21 @@ Partial Public Class frmAssociationsData
         cmbDeleteAuthority.DataSource = New BindingSource() With {.DataSource = UserFlagList}
         cmbDeleteAuthority.ValueMember = "ValueMember"
         cmbDeleteAuthority.DisplayMember = "FormattedDisplayMember"
+
+        cboTypes.DataSource = AssociationTypeList
+        cboTypes.ValueMember = "AssociationTypeValue"
+        cboTypes.DisplayMember = "AssociationTypeName"
+        ' No type is chosen until a record or the user picks one; that choice fills the Id list.
+        cboTypes.SelectedIndex = -1
     End Sub
+
+    Private ReadOnly AssociationTypeList As New List(Of AssociationTypeInfo) From {
+     New AssociationTypeInfo With {.AssociationTypeId = "1", .AssociationTypeName = "User", .AssociationTypeValue = "USER", .AssociationTypeDisplay = "UserId"},
+     New AssociationTypeInfo With {.AssociationTypeId = "2", .AssociationTypeName = "Group", .AssociationTypeValue = "GROUP", .AssociationTypeDisplay = "GroupId"},
+     New AssociationTypeInfo With {.AssociationTypeId = "3", .AssociationTypeName = "Node", .AssociationTypeValue = "NODE", .AssociationTypeDisplay = "NodeId"},
+     New AssociationTypeInfo With {.AssociationTypeId = "4", .AssociationTypeName = "Queue", .AssociationTypeValue = "QUEUE", .AssociationTypeDisplay = "QueueId"},
+     New AssociationTypeInfo With {.AssociationTypeId = "5", .AssociationTypeName = "Route", .AssociationTypeValue = "ROUTE", .AssociationTypeDisplay = "RouteId"},
+     New AssociationTypeInfo With {.AssociationTypeId = "6", .AssociationTypeName = "Rule", .AssociationTypeValue = "RULE", .AssociationTypeDisplay = "RuleId"}}
 
     ''' <summary>
     ''' A single space, not an empty string, stands for GLOBAL. SaveData tests for exactly " " when
@@ -513,7 +570,7 @@ Partial Public Class frmAssociationsData
             Dim errMsg As String = ""
             Dim records As List(Of TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto) = Nothing
             Dim clsRestCalls As New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto)
-            clsRestCalls.GetListOfRecords(String.Format("/hrwfunctions/{0}", GlobalAPICalls.GetLogonDistrict()), records, errMsg)
+            clsRestCalls.GetListOfRecords(String.Format("/hrwffunctions/{0}", GlobalAPICalls.GetLogonDistrict()), records, errMsg)
             With cboFunctions
                 .DataSource = records
                 .DisplayMember = "FunctionId"
