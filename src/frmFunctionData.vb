@@ -277,10 +277,12 @@ Public Class frmFunctionData
         ' Changes raised while saving are not counted as edits. The click handlers then set
         ' __ignoreDataChanges to Not __isDirty, so edit tracking resumes after a failed save.
         __ignoreDataChanges = True
+        ' Validating the controls commits the value still held in the focused control;
+        ' EndEdit below does not do that on every runtime.
+        ValidateChildren()
 
         If __mode = DATA_FORM_MODE.Add Then
-            ' EndEdit commits the value still held in the focused control before validation
-            ' and before the DTO is sent.
+            ' EndEdit ends the edit of the record before validation and before the DTO is sent.
             __bindingSource.EndEdit()
             If Not ValidateData() Then
                 Return isSuccessful
