@@ -6,6 +6,7 @@ Imports TELTANORNetRestClients.DTO.HRSPay
 ''' <summary>The associations form's jobs, opened from the main window against the API stand-in.</summary>
 <Collection("Program")>
 Public Class AssociationsDataTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub InspectShowsTheAssociationReadOnlyAndFollowsNavigationAndThePeerList()

@@ -8,6 +8,7 @@ Imports TELTANORNetRestClients.DTO.HRSPay
 ''' </summary>
 <Collection("Program")>
 Public Class FunctionDataTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub InspectShowsTheFunctionReadOnlyAndFollowsNavigation()

@@ -5,6 +5,7 @@ Imports TELTANORNetRestClients.DTO.HRSPay
 ''' <summary>The group form's jobs, opened from the main window as LaunchDataForm opens it, against the API stand-in.</summary>
 <Collection("Program")>
 Public Class GroupFormTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub InspectShowsTheGroupReadOnlyAndMovesThroughTheList()
