@@ -50,8 +50,8 @@ Public Class UserFormTests
                    form.qgQueues.CurrentCell = form.qgQueues(0, 0)
                    ClickItem(form.tsbMoveDown2)
                    ClickItem(form.tsbDelete2)
-                   form.qgQueues(0, 0).Value = ""
                End Sub)
+            Pick(form.qgQueues, 0, "", 0)
             Assert.Equal({"PAYROLL|False|PAYQ|False|False|False", "HRSTAFF|True|HRQ|False|False|False"}, Rows(form.qgGroups))
             Ui(Sub() ClickItem(form.tsbSave))
             Assert.Equal("Update Successful", Ui(Function() form.tslUser.Text))
@@ -167,7 +167,7 @@ Public Class UserFormTests
             Assert.Equal({"", "E", "bob.baker@lakeside.example"}, Ui(Function() {form.cboUser.Text, CStr(form.cboNotifyMethod.SelectedValue), form.txtNotifyAddress.Text}))
             ' The new user takes over the second group only: the first is left blank.
             Ui(Sub() Enter(form.cboUser, Sub() form.cboUser.SelectedValue = "FOSTER"))
-            Ui(Sub() form.qgGroups(0, 0).Value = "")
+            Pick(form.qgGroups, 0, "", 0)
             Ui(Sub() ClickItem(form.tsbSave))
             Assert.Equal("Added record with Id: FOSTER", Ui(Function() form.tslUser.Text))
 
@@ -200,9 +200,9 @@ Public Class UserFormTests
             Ui(Sub() Enter(form.cboNotifyMethod, Sub() form.cboNotifyMethod.SelectedValue = "E"))
             AddRow(form.qgQueues, "HRQ")
             Assert.Equal("Queue Owner is a required Queues field.", failure())
-            Ui(Sub() form.qgQueues(1, 0).Value = "Y")
+            Pick(form.qgQueues, 1, "Y", 0)
             Assert.Equal("Notification is a required Queues field.", failure())
-            Ui(Sub() form.qgQueues(2, 0).Value = "@")
+            Pick(form.qgQueues, 2, "@", 0)
             Assert.Equal("Approval is a required Queues field.", failure())
             Assert.Null(ApiUser("FOSTER"))
         Finally
@@ -257,14 +257,22 @@ Public Class UserFormTests
         change()
     End Sub
 
-    ''' <summary>Enters the grid's row for new records, as a click does, and fills its cells (Nothing leaves a cell untouched).</summary>
-    Private Shared Sub AddRow(grid As DataGridView, ParamArray values() As Object)
+    ''' <summary>Fills the grid's row for new records, picking each value given from its combo cell (Nothing leaves a cell untouched).</summary>
+    Private Shared Sub AddRow(grid As DataGridView, ParamArray values() As String)
+        Dim row As Integer = Ui(Function() grid.NewRowIndex)
+        For c As Integer = 0 To values.Length - 1
+            If values(c) IsNot Nothing Then Pick(grid, c, values(c), row)
+        Next
+    End Sub
+
+    ''' <summary>Picks a value from a combo cell's list as the user does.</summary>
+    Private Shared Sub Pick(grid As DataGridView, column As Integer, value As String, row As Integer)
         Ui(Sub()
-               grid.CurrentCell = grid(0, grid.NewRowIndex)
-               Dim row As Integer = grid.CurrentCell.RowIndex
-               For c As Integer = 0 To values.Length - 1
-                   If values(c) IsNot Nothing Then grid(c, row).Value = values(c)
-               Next
+               grid.Focus()
+               grid.CurrentCell = grid(column, row)
+               grid.BeginEdit(True)
+               CType(grid.EditingControl, ComboBox).SelectedValue = value
+               grid.EndEdit()
            End Sub)
     End Sub
 
