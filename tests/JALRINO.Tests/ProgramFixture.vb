@@ -29,6 +29,7 @@ Public Class ProgramFixture
         Dim typeReady As New ManualResetEventSlim
         Dim uiThread As New Thread(Sub()
                                  Dim unused As Form = EntryPoint._mainForm
+                                 Dim handle As IntPtr = _UiThreadControl.Handle
                                  typeReady.Set()
                                  EntryPoint.main({"WEBAPIURL=" & ApiUrl, "DataPath=" & DataPath})
                              End Sub)
@@ -49,17 +50,29 @@ Public Class ProgramFixture
         End Get
     End Property
 
+    ''' <summary>
+    ''' Made on the program's UI thread; calls go through it (Mono runs an Invoke on the main window
+    ''' on the caller's thread when that window does not know its thread).
+    ''' </summary>
+    Private Shared ReadOnly _UiThreadControl As New Control
+
+    ''' <summary>Runs a function on the UI thread; fails, rather than waiting for ever, when it opens an unexpected dialog.</summary>
     Public Shared Function Ui(Of T)(f As Func(Of T)) As T
-        Return CType(MainWindow.Invoke(f), T)
+        Dim pending As IAsyncResult = _UiThreadControl.BeginInvoke(f)
+        If Not pending.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("the UI thread did not finish in 60 s (an unexpected dialog?)")
+        Return CType(_UiThreadControl.EndInvoke(pending), T)
     End Function
 
     Public Shared Sub Ui(a As Action)
-        MainWindow.Invoke(a)
+        Ui(Function()
+               a()
+               Return True
+           End Function)
     End Sub
 
     ''' <summary>Starts an action that may open a modal dialog, without waiting for it.</summary>
     Public Shared Sub StartUi(a As Action)
-        MainWindow.BeginInvoke(a)
+        _UiThreadControl.BeginInvoke(a)
     End Sub
 
     Public Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20)
