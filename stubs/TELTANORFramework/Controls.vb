@@ -112,10 +112,17 @@ Namespace TELTANORSystem.GUI.Controls
             If RowIndex > 0 Then GoToRow(RowIndex - 1)
         End Sub
 
+        ''' <summary>A bound grid's row goes from its list, as in the framework's grid (Mono's would drop only the row).</summary>
         Public Sub RemoveRow(row As Integer)
-            Rows.RemoveAt(row)
+            Dim list As CurrencyManager = BoundList()
+            If list IsNot Nothing AndAlso row < list.Count Then list.RemoveAt(row) Else Rows.RemoveAt(row)
             RaiseEvent Dirty("RemoveRow")
         End Sub
+
+        Private Function BoundList() As CurrencyManager
+            If DataSource Is Nothing OrElse BindingContext Is Nothing Then Return Nothing
+            Return TryCast(BindingContext(DataSource, DataMember), CurrencyManager)
+        End Function
 
         ''' <summary>Empties the grid: the rows of a bound table, or the grid's own rows.</summary>
         Public Sub ClearGrid()
@@ -176,7 +183,38 @@ Namespace TELTANORSystem.GUI.Controls
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
 
+        Private _EndingNewRowEdit As Boolean
+
+        ''' <summary>A combo cell keeps the value of the item picked, as in the framework's grid (Mono's keeps its text).</summary>
+        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
+            MyBase.OnCellEndEdit(e)
+            _EndingNewRowEdit = e.RowIndex = NewRowIndex
+            Dim combo As DataGridViewComboBoxColumn = TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
+            If combo Is Nothing OrElse combo.DataSource Is Nothing OrElse combo.DisplayMember = combo.ValueMember Then Return
+            ' A new row's cell reads empty until the row is committed, so a bound row is read from its item.
+            Dim list As CurrencyManager = BoundList()
+            Dim field As PropertyDescriptor = If(list Is Nothing OrElse e.RowIndex >= list.Count, Nothing, list.GetItemProperties().Find(combo.DataPropertyName, True))
+            Dim value As Object = If(field Is Nothing, Me(e.ColumnIndex, e.RowIndex).Value, field.GetValue(list.List(e.RowIndex)))
+            For Each item As Object In ListBindingHelper.GetList(combo.DataSource)
+                Dim members As PropertyDescriptorCollection = TypeDescriptor.GetProperties(item)
+                If Not Equals(members(combo.DisplayMember).GetValue(item), value) Then Continue For
+                value = members(combo.ValueMember).GetValue(item)
+                If field Is Nothing Then Me(e.ColumnIndex, e.RowIndex).Value = value Else field.SetValue(list.List(e.RowIndex), value)
+                Return
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Mono's grid takes the current cell landing on the new-row line for the user adding a row,
+        ''' and adds an item to the bound list. It lands there when an item is added to an empty list
+        ''' before the grid has a row for it (which left a blank item behind), and when an edit of the
+        ''' new row ends (which failed with 'Index was out of range'). Only the user adds an item.
+        ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            Dim list As CurrencyManager = BoundList()
+            Dim ending As Boolean = _EndingNewRowEdit
+            _EndingNewRowEdit = False
+            If ending OrElse (list IsNot Nothing AndAlso Rows.Count - 1 < list.Count) Then Return
             MyBase.OnUserAddedRow(e)
             RaiseEvent Dirty("UserAddedRow")
         End Sub
@@ -234,6 +272,19 @@ Namespace TELTANORSystem.GUI.Controls
                 Return Items.Count
             End Get
         End Property
+
+        ''' <summary>
+        ''' Mono's bindings write a control's value back to the record on every validation, where the
+        ''' framework's write back only a value that changed. A combo showing none of its items (the
+        ''' record's value is not in its list) holds no choice of the user's, so its bindings are held
+        ''' back: written back, the missing value failed the validation and kept the form from closing.
+        ''' </summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            Dim held As List(Of Binding) = DataBindings.Cast(Of Binding).Where(Function(b) SelectedIndex < 0 AndAlso b.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation).ToList()
+            held.ForEach(Sub(b) b.DataSourceUpdateMode = DataSourceUpdateMode.Never)
+            MyBase.OnValidating(e)
+            held.ForEach(Sub(b) b.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation)
+        End Sub
     End Class
 
     Public Class TELTANORTextBox
