@@ -355,6 +355,8 @@ Partial Friend Class frmQueueData
 					Return True
 
 				Case MsgBoxResult.Yes
+					' The navigation's busy flag is released, or SaveData would refuse to run.
+					_IsBusy = False
 					If SaveData() Then
 						Return True
 					Else

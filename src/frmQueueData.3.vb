@@ -217,9 +217,10 @@ Partial Friend Class frmQueueData
                 'process grid
                 .HrwfQueueUser.Clear()
                 For i As Integer = 0 To qgUsers.RowCount - 1
-                    ' Rows with a blank user id are skipped.
+                    ' Every row gets an element, so (i) stays on its row; those of the rows with a
+                    ' blank user id, which are skipped, are dropped after the loop.
+                    .HrwfQueueUser.Add(New DTO.HRSPay.HrwfQueueUserForCreationDto)
                     If (qgUsers.Item(0, i).Value IsNot Nothing AndAlso qgUsers.Item(0, i).Value.ToString <> "") Then
-                        .HrwfQueueUser.Add(New DTO.HRSPay.HrwfQueueUserForCreationDto)
                         ' PadLeft(1) only lengthens an empty string, for example "" becomes " "
                         ' and "Y" stays "Y". No column value is ever sent as an empty string.
                         .HrwfQueueUser(i).UserId = qgUsers.Item(0, i).Value.ToString.PadLeft(1, " "c)
@@ -236,6 +237,7 @@ Partial Friend Class frmQueueData
                         .HrwfQueueUser(i).Rfu = " "
                     End If
                 Next
+                .HrwfQueueUser.RemoveAll(Function(u) u.UserId Is Nothing)
             End With
 
             If aQueue Is Nothing Then
@@ -309,8 +311,8 @@ Partial Friend Class frmQueueData
                 'process grid
                 .HrwfQueueUser.Clear()
                 For i As Integer = 0 To qgUsers.RowCount - 1
+                    .HrwfQueueUser.Add(New DTO.HRSPay.HrwfQueueUserForUpdateDto)
                     If (qgUsers.Item(0, i).Value IsNot Nothing AndAlso qgUsers.Item(0, i).Value.ToString <> "") Then
-                        .HrwfQueueUser.Add(New DTO.HRSPay.HrwfQueueUserForUpdateDto)
                         .HrwfQueueUser(i).UserId = qgUsers.Item(0, i).Value.ToString.PadLeft(1, " "c)
                         .HrwfQueueUser(i).MiscFlag01 = qgUsers.Item(1, i).Value.ToString.PadLeft(1, " "c)
                         .HrwfQueueUser(i).MiscFlag02 = qgUsers.Item(2, i).Value.ToString.PadLeft(1, " "c)
@@ -325,6 +327,7 @@ Partial Friend Class frmQueueData
                         .HrwfQueueUser(i).Rfu = " "
                     End If
                 Next
+                .HrwfQueueUser.RemoveAll(Function(u) u.UserId Is Nothing)
             End With
 
             If aQueue Is Nothing Then
@@ -396,6 +399,7 @@ Partial Friend Class frmQueueData
                     Return False
                 End If
                 ' On success the status bar goes back to showing the queue.
+                _CurrentQueue = New M_REQ_QUEUE With {.RqqeQueue = txtQueue.Text, .RqqeName = txtName.Text, .RqqeDiQueue = gstrActiveDiNo}
                 tslQueue.Text = getDisplayedQueue(_CurrentQueue)
             End If
         End If

@@ -108,9 +108,9 @@ Partial Friend Class frmQueueData
             End If
 
 
-            If _MyMode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.MODEEDIT Then
+            If _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.MODEADD Then
 
-                ' Every mode other than edit treats the current item as a creation DTO.
+                ' Add mode's current item is a creation DTO.
                 Dim queueDto = TryCast(__bindingSource.Current, HrwfQueueForCreationDto)
 
                 txtQueue.DataBindings.Add(New Binding("Text", __bindingSource, "QueueId", True))
@@ -159,7 +159,7 @@ Partial Friend Class frmQueueData
 
 
             Else
-                ' In edit mode the editable fields bind to a mapped update copy, so typing changes
+                ' In inspect and edit mode the fields bind to a mapped update copy, so typing changes
                 ' that copy rather than the listed record. QueueId alone stays bound to the
                 ' original source.
                 Dim queueDto = MapRecordToUpdateDTO(CType(__bindingSource.Current, HrwfQueueDto))

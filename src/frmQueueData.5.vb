@@ -65,10 +65,10 @@ Partial Friend Class frmQueueData
                 ElseIf xresp = Windows.Forms.DialogResult.Yes Then
                     'user wants to save the recent changes before leaving
                     _SaveClose = True
-                    ' While this is set, a close raised during the save goes straight to CloseForm
-                    ' without prompting again; it is cleared afterwards so later closes prompt
-                    ' again.
-                    SaveData()
+                    ' While this is set, the close that follows a successful save goes straight to
+                    ' CloseForm without prompting again; it is cleared afterwards so later closes
+                    ' prompt again.
+                    If SaveData() Then CloseForm(sender)
                     _SaveClose = False
                 End If
             Else
@@ -92,9 +92,9 @@ Partial Friend Class frmQueueData
         TELTANORBase.AddSettingsUpdate("GENERAL", UCase("frmQueueData-WIDTH"), Me.Width.ToString, "Queue Form - Width", False)
         TELTANORBase.AddSettingsUpdate("GENERAL", UCase("frmQueueData-TOP"), Me.Location.X.ToString, "Queue Form - Top", False)
         TELTANORBase.AddSettingsUpdate("GENERAL", UCase("frmQueueData-LEFT"), Me.Location.Y.ToString, "Queue Form - Left", False)
+        SaveGridSettings()
         TELTANORBase.UpdateSettings()
         System.Windows.Forms.Application.DoEvents()
-        SaveGridSettings()
     End Sub
 
     Private Sub ApplySettings()
@@ -201,6 +201,9 @@ Partial Friend Class frmQueueData
         chkTimeOutOrig.Checked = IIf(recOriginal.MiscFlag05 = "Y", True, False)
 
         'displays data for selected Queue.
+        ' The queue id is shown here too: where its binding shows it only after this handler, the
+        ' flags cleared below would not cover it.
+        txtQueue.Text = recOriginal.QueueId
         Dim xRow As DataRow
         Try
             ' A queue without Days throws here, and the box is shown empty.
