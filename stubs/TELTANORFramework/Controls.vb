@@ -112,37 +112,23 @@ Namespace TELTANORSystem.GUI.Controls
             If RowIndex > 0 Then GoToRow(RowIndex - 1)
         End Sub
 
+        ''' <summary>
+        ''' Removes a row, a bound grid's from its list (Mono's grid would drop only the row), leaving
+        ''' the edit first (Mono would end it in the row that takes its place) and then going to that row.
+        ''' </summary>
         Public Sub RemoveRow(row As Integer)
-            Rows.RemoveAt(row)
+            Dim column As Integer = If(CurrentCell Is Nothing, 0, CurrentCell.ColumnIndex)
+            CurrentCell = Nothing
+            Dim list As CurrencyManager = BoundList()
+            If list IsNot Nothing AndAlso row < list.Count Then list.RemoveAt(row) Else Rows.RemoveAt(row)
+            If RowCount > 0 Then CurrentCell = Me(column, Math.Min(row, RowCount - 1))
             RaiseEvent Dirty("RemoveRow")
         End Sub
 
-        Private _Table As DataTable
-
-        ''' <summary>
-        ''' A DataTable given as data source is shown as the grid's own rows, in the order of its default
-        ''' view, each time it is given: Mono's grid, bound to a table, throws when a new row is edited and
-        ''' does not follow rows cleared, added or removed.
-        ''' </summary>
-        Public Shadows Property DataSource As Object
-            Get
-                Return If(_Table, MyBase.DataSource)
-            End Get
-            Set(value As Object)
-                _Table = TryCast(value, DataTable)
-                MyBase.DataSource = If(_Table Is Nothing, value, Nothing)
-                If _Table Is Nothing Then Return
-                For i As Integer = Rows.Count - 1 To 0 Step -1
-                    If Not Rows(i).IsNewRow Then Rows.RemoveAt(i)
-                Next
-                For Each record As DataRowView In _Table.DefaultView
-                    Dim row As DataGridViewRow = Rows(Rows.Add())
-                    For Each column As DataGridViewColumn In Columns
-                        If _Table.Columns.Contains(column.DataPropertyName) Then row.Cells(column.Index).Value = record(column.DataPropertyName)
-                    Next
-                Next
-            End Set
-        End Property
+        Private Function BoundList() As CurrencyManager
+            If DataSource Is Nothing OrElse BindingContext Is Nothing Then Return Nothing
+            Return TryCast(BindingContext(DataSource, DataMember), CurrencyManager)
+        End Function
 
         ''' <summary>Empties the grid: the rows of a bound table, or the grid's own rows.</summary>
         Public Sub ClearGrid()
@@ -150,7 +136,6 @@ Namespace TELTANORSystem.GUI.Controls
             If table Is Nothing AndAlso TypeOf DataSource Is DataView Then table = CType(DataSource, DataView).Table
             If table IsNot Nothing Then
                 table.Rows.Clear()
-                If table Is _Table Then DataSource = table
             ElseIf DataSource IsNot Nothing Then
                 DataSource = Nothing
             Else
@@ -199,49 +184,43 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), cancel)
         End Sub
 
-        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
-            KeepItemValues(e.RowIndex)
-            MyBase.OnCellEndEdit(e)
-        End Sub
-
-        ''' <summary>
-        ''' Combo cells keep the value of the item picked, as on .NET; Mono's keep the item's text. A new
-        ''' row's cells read empty until Mono has added the row, so that row is done when the next one starts.
-        ''' </summary>
-        Private Sub KeepItemValues(row As Integer)
-            If row < 0 OrElse row >= Rows.Count Then Return
-            For Each column As DataGridViewComboBoxColumn In Columns.OfType(Of DataGridViewComboBoxColumn)()
-                Dim cell As DataGridViewCell = Rows(row).Cells(column.Index)
-                Dim item As Object = If(cell.Value Is Nothing OrElse IsDBNull(cell.Value), Nothing, ItemOf(column, column.DisplayMember, cell.Value.ToString()))
-                If item IsNot Nothing Then cell.Value = TypeDescriptor.GetProperties(item)(column.ValueMember).GetValue(item)
-            Next
-        End Sub
-
-        ''' <summary>The item of a combo column's list whose member reads as the text given, or Nothing.</summary>
-        Private Shared Function ItemOf(column As DataGridViewComboBoxColumn, member As String, text As String) As Object
-            If column.DataSource Is Nothing OrElse column.ValueMember = "" Then Return Nothing
-            Return If(TryCast(column.DataSource, IListSource)?.GetList(), CType(column.DataSource, IList)).Cast(Of Object).
-                FirstOrDefault(Function(i) Convert.ToString(TypeDescriptor.GetProperties(i)(member).GetValue(i)) = text)
-        End Function
-
-        ''' <summary>A combo cell shows its item's text, as on .NET (Mono shows the value); a value with no item shows blank.</summary>
-        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
-            Dim column As DataGridViewComboBoxColumn = If(e.ColumnIndex < 0, Nothing, TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn))
-            If column IsNot Nothing AndAlso column.DataSource IsNot Nothing AndAlso column.ValueMember <> "" AndAlso e.Value IsNot Nothing Then
-                Dim item As Object = ItemOf(column, column.ValueMember, e.Value.ToString())
-                e.Value = If(item Is Nothing, "", TypeDescriptor.GetProperties(item)(column.DisplayMember).GetValue(item))
-                e.FormattingApplied = True
-            End If
-            MyBase.OnCellFormatting(e)
-        End Sub
-
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
             MyBase.OnCellValueChanged(e)
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
 
+        Private _EndingNewRowEdit As Boolean
+
+        ''' <summary>A combo cell keeps the value of the item picked, as in the framework's grid (Mono's keeps its text).</summary>
+        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
+            MyBase.OnCellEndEdit(e)
+            _EndingNewRowEdit = e.RowIndex = NewRowIndex
+            Dim combo As DataGridViewComboBoxColumn = TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
+            If combo Is Nothing OrElse combo.DataSource Is Nothing OrElse combo.DisplayMember = combo.ValueMember Then Return
+            ' A new row's cell reads empty until the row is committed, so a bound row is read from its item.
+            Dim list As CurrencyManager = BoundList()
+            Dim field As PropertyDescriptor = If(list Is Nothing OrElse e.RowIndex >= list.Count, Nothing, list.GetItemProperties().Find(combo.DataPropertyName, True))
+            Dim value As Object = If(field Is Nothing, Me(e.ColumnIndex, e.RowIndex).Value, field.GetValue(list.List(e.RowIndex)))
+            For Each item As Object In ListBindingHelper.GetList(combo.DataSource)
+                Dim members As PropertyDescriptorCollection = TypeDescriptor.GetProperties(item)
+                If Not Equals(members(combo.DisplayMember).GetValue(item), value) Then Continue For
+                value = members(combo.ValueMember).GetValue(item)
+                If field Is Nothing Then Me(e.ColumnIndex, e.RowIndex).Value = value Else field.SetValue(list.List(e.RowIndex), value)
+                Return
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Mono's grid takes the current cell landing on the new-row line for the user adding a row,
+        ''' and adds an item to the bound list. It lands there when an item is added to an empty list
+        ''' before the grid has a row for it (which left a blank item behind), and when an edit of the
+        ''' new row ends (which failed with 'Index was out of range'). Only the user adds an item.
+        ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            KeepItemValues(Rows.Count - 2)
+            Dim list As CurrencyManager = BoundList()
+            Dim ending As Boolean = _EndingNewRowEdit
+            _EndingNewRowEdit = False
+            If ending OrElse (list IsNot Nothing AndAlso Rows.Count - 1 < list.Count) Then Return
             MyBase.OnUserAddedRow(e)
             RaiseEvent Dirty("UserAddedRow")
         End Sub
@@ -251,12 +230,37 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent Dirty("UserDeletedRow")
         End Sub
 
+        ''' <summary>
+        ''' A drop-down cell's editor starts on the cell's value (nothing chosen for none), as on .NET:
+        ''' Mono's would start on, and then keep, its first choice.
+        ''' </summary>
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
+            Dim list As ComboBox = TryCast(e.Control, ComboBox)
+            If list IsNot Nothing AndAlso Convert.ToString(CurrentCell.Value) = "" Then list.SelectedIndex = -1 Else If list IsNot Nothing Then list.SelectedValue = CurrentCell.Value
             MyBase.OnEditingControlShowing(e)
-            ' Mono opens a combo cell on no item, which would blank the cell; it opens on the cell's item.
-            If TypeOf e.Control Is ComboBox AndAlso CType(e.Control, ComboBox).DataSource IsNot Nothing AndAlso Convert.ToString(CurrentCell.Value) <> "" Then CType(e.Control, ComboBox).SelectedValue = CurrentCell.Value
             Dim box As TextBox = TryCast(e.Control, TextBox)
             RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
+        End Sub
+
+        ''' <summary>A combo cell shows its item's text, as on .NET (Mono shows the value); a value with no item shows blank.</summary>
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            Dim column As DataGridViewComboBoxColumn = If(e.ColumnIndex < 0, Nothing, TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn))
+            If column IsNot Nothing AndAlso column.DataSource IsNot Nothing AndAlso column.ValueMember <> "" AndAlso e.Value IsNot Nothing Then
+                Dim item As Object = ListBindingHelper.GetList(column.DataSource).Cast(Of Object).
+                    FirstOrDefault(Function(i) Convert.ToString(TypeDescriptor.GetProperties(i)(column.ValueMember).GetValue(i)) = e.Value.ToString())
+                e.Value = If(item Is Nothing, "", TypeDescriptor.GetProperties(item)(column.DisplayMember).GetValue(item))
+                e.FormattingApplied = True
+            End If
+            MyBase.OnCellFormatting(e)
+        End Sub
+
+        ''' <summary>A column given its data property after the grid is bound gets bound too, as on .NET: the grid rebinds.</summary>
+        Protected Overrides Sub OnColumnDataPropertyNameChanged(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnDataPropertyNameChanged(e)
+            If DataSource Is Nothing Then Return
+            Dim source As Object = DataSource
+            DataSource = Nothing
+            DataSource = source
         End Sub
     End Class
 
@@ -274,14 +278,6 @@ Namespace TELTANORSystem.GUI.Controls
         Public Property GrowToFit As TELTANORControlGrowToFitSpecs
         Public Property HasAssociateLabel As Boolean
         Public Property IsMasterFile As Boolean
-
-        ''' <summary>
-        ''' With no item chosen, a binding writes Nothing into a property of its source, as .NET does for
-        ''' a reference type; Mono writes DBNull, which fails, so the combo fails validation and no form closes.
-        ''' </summary>
-        Public Sub New()
-            AddHandler DataBindings.CollectionChanged, Sub(sender, e) If e.Action = CollectionChangeAction.Add Then CType(e.Element, Binding).DataSourceNullValue = Nothing
-        End Sub
 
         ''' <summary>False stops the user from changing the choice.</summary>
         <DefaultValue(True)>
@@ -309,6 +305,19 @@ Namespace TELTANORSystem.GUI.Controls
                 Return Items.Count
             End Get
         End Property
+
+        ''' <summary>
+        ''' Mono's bindings write a control's value back to the record on every validation, where the
+        ''' framework's write back only a value that changed. A combo showing none of its items (the
+        ''' record's value is not in its list) holds no choice of the user's, so its bindings are held
+        ''' back: written back, the missing value failed the validation and kept the form from closing.
+        ''' </summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            Dim held As List(Of Binding) = DataBindings.Cast(Of Binding).Where(Function(b) SelectedIndex < 0 AndAlso b.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation).ToList()
+            held.ForEach(Sub(b) b.DataSourceUpdateMode = DataSourceUpdateMode.Never)
+            BoundValues.Write(Me, e, AddressOf MyBase.OnValidating)
+            held.ForEach(Sub(b) b.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation)
+        End Sub
     End Class
 
     Public Class TELTANORTextBox
@@ -343,7 +352,34 @@ Namespace TELTANORSystem.GUI.Controls
                 [ReadOnly] = Not value
             End Set
         End Property
+
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            BoundValues.Write(Me, e, AddressOf MyBase.OnValidating)
+        End Sub
     End Class
+
+    ''' <summary>
+    ''' Writes a control's bound values as it validates and, where one changed, has its BindingSource
+    ''' raise CurrentItemChanged, as .NET's does by itself (Mono's raises it only for IEditableObject items).
+    ''' </summary>
+    Friend Module BoundValues
+        Friend Sub Write(control As Control, e As CancelEventArgs, validate As Action(Of CancelEventArgs))
+            Dim bindings As List(Of Binding) = control.DataBindings.Cast(Of Binding).ToList()
+            Dim before As List(Of Object) = bindings.Select(AddressOf Value).ToList()
+            validate(e)
+            For i As Integer = 0 To bindings.Count - 1
+                Dim source As BindingSource = TryCast(bindings(i).DataSource, BindingSource)
+                If source IsNot Nothing AndAlso Not Equals(If(before(i), ""), If(Value(bindings(i)), "")) Then
+                    GetType(BindingSource).GetMethod("OnCurrentItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(source, {EventArgs.Empty})
+                End If
+            Next
+        End Sub
+
+        Private Function Value(b As Binding) As Object
+            Dim item As Object = If(b.BindingManagerBase Is Nothing OrElse b.BindingManagerBase.Count = 0, Nothing, b.BindingManagerBase.Current)
+            Return If(item Is Nothing, Nothing, TypeDescriptor.GetProperties(item)(b.BindingMemberInfo.BindingField)?.GetValue(item))
+        End Function
+    End Module
 
     Public Class TELTANORCheckBox
         Inherits CheckBox
@@ -531,10 +567,10 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
-        ''' <summary>The account number without its delimiters.</summary>
+        ''' <summary>The account number without its delimiters; an empty one leaves the box blank.</summary>
         Public Property ClipText As String
             Get
-                If FldCount = 0 Then Return Text
+                If FldCount = 0 OrElse Text = "" Then Return Text
                 Dim clip As New System.Text.StringBuilder
                 Dim pos As Integer = 0
                 For i As Integer = 0 To FldCount - 1
@@ -544,7 +580,7 @@ Namespace TELTANORSystem.GUI.Controls
                 Return clip.ToString()
             End Get
             Set(value As String)
-                Text = If(FldCount = 0, value, FormatAcct(value))
+                Text = If(FldCount = 0 OrElse String.IsNullOrEmpty(value), value, FormatAcct(value))
             End Set
         End Property
 
@@ -588,7 +624,7 @@ Namespace TELTANORSystem.GUI.Controls
             Return -1
         End Function
 
-        ''' <summary>Typing overwrites the field characters, skipping delimiters; numeric fields take digits only.</summary>
+        ''' <summary>Typing into a blank box starts from the preset; it overwrites the field characters, skipping delimiters; numeric fields take digits only.</summary>
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
             If e.Handled OrElse Char.IsControl(e.KeyChar) Then Return
@@ -597,6 +633,7 @@ Namespace TELTANORSystem.GUI.Controls
                 e.Handled = Not _Editable
                 Return
             End If
+            If Text = "" Then Text = FormatAcct(FldPresetAllFields)
             Dim position As Integer = SelectionStart
             While position < Text.Length AndAlso FieldAt(position) < 0
                 position += 1
