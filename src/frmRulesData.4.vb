@@ -102,7 +102,7 @@ Partial Class frmRulesData
 
           Try
             Me.qgRules.CurrentCell = Me.qgRules(2, 0)
-            qgRules.GotoCell(0, 2, True)
+            qgRules.GotoCell(2, 0, True)
           Catch ex As Exception
             'ignore
           End Try
@@ -118,6 +118,9 @@ Partial Class frmRulesData
             acctDataEntryCtrl.ClipText = acctMasks.ElementAt(i).Acctclass
           Next
         Else
+          For Each det In CType(__bindingSource.Current, HrwfRuleDto).HrwfRuleDet
+            _dtGridDisplay.Rows.Add(det.SeqNo, GetFunctionTypeForVariable(det.Variable), det.Variable, det.Operator, det.LoValue, det.HiValue)
+          Next
           Dim acctMasks = CType(__bindingSource.Current, HrwfRuleDto).HrwfRuleAcct
 
           For i As Integer = 0 To acctMasks.Count - 1
@@ -168,7 +171,7 @@ Partial Class frmRulesData
 
         Try
           Me.qgRules.CurrentCell = Me.qgRules(2, 0)
-          qgRules.GotoCell(0, 2, True)
+          qgRules.GotoCell(2, 0, True)
         Catch ex As Exception
           'ignore
         End Try
@@ -390,7 +393,7 @@ Partial Class frmRulesData
       If ruleDto.HrwfRuleDet IsNot Nothing Then
         ' The first non-blank variable fixes the function type, and every later variable must
         ' match it. Exit Sub leaves only the current item's lambda, so ForEach still visits the
-        ' later items.
+        ' later items; the line count stops at the first mismatch.
         ruleDto.HrwfRuleDet.ForEach(
           Sub(det)
             'make sure that the variable is for the given data type
@@ -404,7 +407,7 @@ Partial Class frmRulesData
                 Exit Sub
               End If
             End If
-            currentLineNumber += 1
+            If Not foundDifferentFunction Then currentLineNumber += 1
           End Sub)
         ' The function-type check runs before ValidateRuleDetails, so a mixed rule is reported
         ' before any value errors.
@@ -469,7 +472,7 @@ Partial Class frmRulesData
                 Exit Sub
               End If
             End If
-            currentLineNumber += 1
+            If Not foundDifferentFunction Then currentLineNumber += 1
           End Sub)
         If foundDifferentFunction Then
           DisplayStatus($"Different function type variable found on Line # {currentLineNumber}")

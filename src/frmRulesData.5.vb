@@ -235,7 +235,7 @@ Partial Public Class frmRulesData
                 ' This lands on column 2 of the first row. When the rule has no lines the move
                 ' throws and is ignored.
                 qgRules.CurrentCell = qgRules(2, 0)
-                qgRules.GotoCell(0, 2, True)
+                qgRules.GotoCell(2, 0, True)
 
             Catch ex As Exception
             End Try
@@ -249,6 +249,11 @@ Partial Public Class frmRulesData
             ' can raise change events that set the flag. A freshly loaded record must start clean.
             __isDirty = False
         Else
+            _dtGridDisplay.Rows.Clear()
+            For Each item In CType(__bindingSource.Current, HrwfRuleDto).HrwfRuleDet
+                _dtGridDisplay.Rows.Add(item.SeqNo, GetFunctionTypeForVariable(item.Variable), item.Variable, item.Operator, item.LoValue, item.HiValue)
+            Next
+            ClearAccountMasks()
             'set account boxes mask - this applies for ViewMode
             Dim accounts = CType(__bindingSource.Current, HrwfRuleDto).HrwfRuleAcct
             ' View mode shows the accounts straight from the browsed record, with no update copy.

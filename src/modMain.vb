@@ -181,7 +181,7 @@ Module modMain
             theCombo.AssociateLabelText = objDistrict.AcctTitle
         End If
         theCombo.FldCount = objDistrict.AcNoFields
-        For intCnt = 0 To objDistrict.AcNoFields
+        For intCnt = 0 To objDistrict.AcNoFields - 1
             theCombo.FldLen(intCnt) = objDistrict.AcFieldLen(intCnt)
             theCombo.FldDelimiter(intCnt) = objDistrict.AcFieldDelim(intCnt)
             theCombo.FldDefaultFillChar(intCnt) = "?"

@@ -112,8 +112,12 @@ Namespace TELTANORSystem.GUI.Controls
             If RowIndex > 0 Then GoToRow(RowIndex - 1)
         End Sub
 
+        ''' <summary>Removes a row (a bound grid's from its list), leaving the edit first and then going to the row that took its place.</summary>
         Public Sub RemoveRow(row As Integer)
-            Rows.RemoveAt(row)
+            Dim column As Integer = If(CurrentCell Is Nothing, 0, CurrentCell.ColumnIndex)
+            CurrentCell = Nothing
+            If DataSource Is Nothing Then Rows.RemoveAt(row) Else CType(BindingContext(DataSource, DataMember), CurrencyManager).RemoveAt(row)
+            If RowCount > 0 Then CurrentCell = Me(column, Math.Min(row, RowCount - 1))
             RaiseEvent Dirty("RemoveRow")
         End Sub
 
@@ -174,7 +178,10 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent Dirty("UserDeletedRow")
         End Sub
 
+        ''' <summary>A drop-down cell's editor starts on the cell's value (nothing chosen for none), as on .NET: Mono's would start on, and then keep, its first choice.</summary>
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
+            Dim list As ComboBox = TryCast(e.Control, ComboBox)
+            If list IsNot Nothing AndAlso Convert.ToString(CurrentCell.Value) = "" Then list.SelectedIndex = -1 Else If list IsNot Nothing Then list.SelectedValue = CurrentCell.Value
             MyBase.OnEditingControlShowing(e)
             Dim box As TextBox = TryCast(e.Control, TextBox)
             RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
@@ -206,6 +213,17 @@ Namespace TELTANORSystem.GUI.Controls
                 Enabled = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' With nothing chosen, a bound text property gets Nothing, as on .NET: Mono's Binding
+        ''' would write DBNull, fail and cancel the validation (and with it the form's closing).
+        ''' </summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            For Each b As Binding In DataBindings
+                If b.DataSourceNullValue Is DBNull.Value Then b.DataSourceNullValue = Nothing
+            Next
+            BoundValues.Write(Me, e, AddressOf MyBase.OnValidating)
+        End Sub
 
         ''' <summary>Empties the list, unbinding it first.</summary>
         Public Sub Clear()
@@ -256,7 +274,34 @@ Namespace TELTANORSystem.GUI.Controls
                 [ReadOnly] = Not value
             End Set
         End Property
+
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            BoundValues.Write(Me, e, AddressOf MyBase.OnValidating)
+        End Sub
     End Class
+
+    ''' <summary>
+    ''' Writes a control's bound values as it validates and, where one changed, has its BindingSource
+    ''' raise CurrentItemChanged, as .NET's does by itself (Mono's raises it only for IEditableObject items).
+    ''' </summary>
+    Friend Module BoundValues
+        Friend Sub Write(control As Control, e As CancelEventArgs, validate As Action(Of CancelEventArgs))
+            Dim bindings As List(Of Binding) = control.DataBindings.Cast(Of Binding).ToList()
+            Dim before As List(Of Object) = bindings.Select(AddressOf Value).ToList()
+            validate(e)
+            For i As Integer = 0 To bindings.Count - 1
+                Dim source As BindingSource = TryCast(bindings(i).DataSource, BindingSource)
+                If source IsNot Nothing AndAlso Not Equals(If(before(i), ""), If(Value(bindings(i)), "")) Then
+                    GetType(BindingSource).GetMethod("OnCurrentItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(source, {EventArgs.Empty})
+                End If
+            Next
+        End Sub
+
+        Private Function Value(b As Binding) As Object
+            Dim item As Object = If(b.BindingManagerBase Is Nothing OrElse b.BindingManagerBase.Count = 0, Nothing, b.BindingManagerBase.Current)
+            Return If(item Is Nothing, Nothing, TypeDescriptor.GetProperties(item)(b.BindingMemberInfo.BindingField)?.GetValue(item))
+        End Function
+    End Module
 
     Public Class TELTANORCheckBox
         Inherits CheckBox
@@ -444,10 +489,10 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
-        ''' <summary>The account number without its delimiters.</summary>
+        ''' <summary>The account number without its delimiters; an empty one leaves the box blank.</summary>
         Public Property ClipText As String
             Get
-                If FldCount = 0 Then Return Text
+                If FldCount = 0 OrElse Text = "" Then Return Text
                 Dim clip As New System.Text.StringBuilder
                 Dim pos As Integer = 0
                 For i As Integer = 0 To FldCount - 1
@@ -457,7 +502,7 @@ Namespace TELTANORSystem.GUI.Controls
                 Return clip.ToString()
             End Get
             Set(value As String)
-                Text = If(FldCount = 0, value, FormatAcct(value))
+                Text = If(FldCount = 0 OrElse String.IsNullOrEmpty(value), value, FormatAcct(value))
             End Set
         End Property
 
@@ -501,7 +546,7 @@ Namespace TELTANORSystem.GUI.Controls
             Return -1
         End Function
 
-        ''' <summary>Typing overwrites the field characters, skipping delimiters; numeric fields take digits only.</summary>
+        ''' <summary>Typing into a blank box starts from the preset; it overwrites the field characters, skipping delimiters; numeric fields take digits only.</summary>
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
             If e.Handled OrElse Char.IsControl(e.KeyChar) Then Return
@@ -510,6 +555,7 @@ Namespace TELTANORSystem.GUI.Controls
                 e.Handled = Not _Editable
                 Return
             End If
+            If Text = "" Then Text = FormatAcct(FldPresetAllFields)
             Dim position As Integer = SelectionStart
             While position < Text.Length AndAlso FieldAt(position) < 0
                 position += 1
