@@ -41,11 +41,9 @@ Public Class RulesFormTests
                Filter(f, " ")
                Assert.Equal(9, VariableChoices(f).Length)
            End Sub)
-        ChooseVariable(f, -1, "EXTRAHRS")
+        ChooseVariable(f, "EXTRAHRS")
         Ui(Sub() Assert.Equal({",001003,EXTRAHRS,EQ,,"}, Lines(f)))
-        StartUi(Sub() ClickItem(f.tsbClose))
-        Assert.Equal("You have unsaved changes on this screen. Do you want to save them before closing?", AnswerMessageBox("No"))
-        WaitFor(Function() Not Ui(Function() f.Visible))
+        Assert.Equal("You have unsaved changes on this screen. Do you want to save them before closing?", CloseForm(f, "No"))
     End Sub
 
     <Fact>
@@ -81,9 +79,7 @@ Public Class RulesFormTests
         StartUi(Sub() ClickItem(f.tsbNext))
         Assert.Equal("You have unsaved changes on this screen. Do you want to save them?", AnswerMessageBox("Cancel"))
         Ui(Sub() Assert.Equal("RT7C", f.txtId.Text))
-        StartUi(Sub() ClickItem(f.tsbClose))
-        AnswerMessageBox("No")
-        WaitFor(Function() Not Ui(Function() f.Visible) AndAlso Ui(Function() MainWindow.ProgMode) = modMain.Program_Modes.Lookup)
+        CloseForm(f, "No")
         Assert.Equal("CHG", Rule("RT7C").NameAbbr)
     End Sub
 
@@ -120,7 +116,7 @@ Public Class RulesFormTests
                f.ValidateChildren()
                ClickItem(f.tsbSaveClose)
            End Sub)
-        WaitFor(Function() Not Ui(Function() f.Visible) AndAlso Ui(Function() MainWindow.ProgMode) = modMain.Program_Modes.Lookup)
+        Gone(f)
         Dim saved As HrwfRuleDto = Rule("RT7F")
         Assert.Equal({"Salary over limit", "S"}, {saved.Name, saved.MiscFlag03})
         Assert.Equal({"1SALARYGT50000"}, saved.HrwfRuleDet.Select(Function(d) d.SeqNo & d.Variable & d.Operator & d.LoValue))
@@ -177,8 +173,7 @@ Public Class RulesFormTests
                    Assert.Equal("01.ABC.1234", box.Text)
                    Assert.Equal("01ABC1234", box.ClipText)
                End Sub)
-            StartUi(Sub() ClickItem(f.tsbClose))
-            WaitFor(Function() Not Ui(Function() f.Visible))
+            CloseForm(f)
         Finally
             TELTANORClass.UserDiNo = "1"
             ClickNode("NodeRules")
@@ -187,7 +182,7 @@ Public Class RulesFormTests
 
     ''' <summary>Opens the form from the main window with the rule selected, as the user does.</summary>
     Private Shared Function Open(item As ToolStripItem, Optional id As String = Nothing) As frmRulesData
-        Threading.Thread.Sleep(500)
+        Threading.Thread.Sleep(500) ' lets the main window finish painting: Mono's grid can fail to paint one being reloaded
         WaitFor(Function() Ui(Function() MainWindow.Enabled AndAlso MainWindow.treeMain.Enabled))
         ClickNode("NodeRules")
         If id IsNot Nothing Then
@@ -205,9 +200,17 @@ Public Class RulesFormTests
         Return f
     End Function
 
-    Private Shared Sub CloseForm(f As frmRulesData)
-        Ui(Sub() ClickItem(f.tsbClose))
-        WaitFor(Function() Not Ui(Function() f.Visible) AndAlso Ui(Function() MainWindow.ProgMode) = modMain.Program_Modes.Lookup)
+    ''' <summary>Closes the form, answering its unsaved-changes question when given, and gives the question.</summary>
+    Private Shared Function CloseForm(f As frmRulesData, Optional answer As String = Nothing) As String
+        StartUi(Sub() ClickItem(f.tsbClose))
+        If answer IsNot Nothing Then CloseForm = AnswerMessageBox(answer)
+        Gone(f)
+    End Function
+
+    ''' <summary>Waits for the form to be gone and the main window back in Lookup, and for the X server to drop its windows.</summary>
+    Private Shared Sub Gone(f As frmRulesData)
+        WaitFor(Function() Ui(Function() f.IsDisposed AndAlso MainWindow.ProgMode = modMain.Program_Modes.Lookup))
+        Threading.Thread.Sleep(500)
     End Sub
 
     ''' <summary>The grid's condition lines (those with a variable): seq no, function type, variable, operator, low, high.</summary>
@@ -238,20 +241,11 @@ Public Class RulesFormTests
         Commit(f.cmbFunctionTypeFilter)
     End Sub
 
-    ''' <summary>Picks a variable in a line's Variable cell (-1: a new line) as the user does in its drop-down.</summary>
-    Private Shared Sub ChooseVariable(f As frmRulesData, row As Integer, name As String)
-        If row < 0 Then
-            Ui(Sub() f.qgRules.CurrentCell = f.qgRules(2, f.qgRules.Rows.Count - 1))
-            row = Ui(Function() f.qgRules.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(2).Value) = "" AndAlso r.DataBoundItem IsNot Nothing AndAlso Not r.IsNewRow).Index)
-        End If
-        Ui(Sub()
-               f.qgRules.CurrentCell = f.qgRules(2, row)
-               f.qgRules.BeginEdit(True)
-               Dim box As ComboBox = CType(f.qgRules.EditingControl, ComboBox)
-               box.SelectedIndex = box.FindStringExact(name)
-               Commit(box)
-               f.qgRules.EndEdit()
-           End Sub)
+    ''' <summary>Starts a line in the grid's new row and picks its variable in the drop-down, as the user does.</summary>
+    Private Shared Sub ChooseVariable(f As frmRulesData, name As String)
+        Ui(Sub() f.qgRules.CurrentCell = f.qgRules(2, f.qgRules.Rows.Count - 1))
+        Dim row As Integer = Ui(Function() f.qgRules.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(2).Value) = "" AndAlso r.DataBoundItem IsNot Nothing AndAlso Not r.IsNewRow).Index)
+        SetCell(f, 2, row, name)
     End Sub
 
     Private Shared Sub Type(box As Control, keys As String)
@@ -260,10 +254,10 @@ Public Class RulesFormTests
         Next
     End Sub
 
-    ''' <summary>Adds a line "VARIABLE/OP/LO/HI" in the grid's new row.</summary>
+    ''' <summary>Adds a line "VARIABLE/OP/LO[/HI]" in the grid's new row.</summary>
     Private Shared Sub AddLine(f As frmRulesData, line As String)
         Dim parts As String() = (line & "///").Split("/"c)
-        ChooseVariable(f, -1, parts(0))
+        ChooseVariable(f, parts(0))
         Dim row As Integer = Ui(Function() f.qgRules.Rows.Cast(Of DataGridViewRow).Last(Function(r) Convert.ToString(r.Cells(2).Value) = parts(0)).Index)
         For col As Integer = 3 To 5
             SetCell(f, col, row, parts(col - 2))
@@ -291,7 +285,7 @@ Public Class RulesFormTests
         Dim created As HrwfRuleDto = Nothing
         Assert.True(New WebApiSyncCalls(Of HrwfRuleDto)().AddSingleRecord("/hrwfrules/1", created, "", New HrwfRuleForCreationDto With {
             .RuleId = id, .Name = "To change", .NameAbbr = "CHG", .MiscFlag01 = "T", .MiscFlag02 = "C", .MiscFlag03 = "S",
-            .HrwfRuleDet = lines.Select(Function(l, i) (l & "/").Split("/"c)).Select(Function(p, i) New HrwfRuleDetForCreationDto With {.SeqNo = i + 1, .Variable = p(0), .Operator = p(1), .LoValue = p(2), .HiValue = p(3)}).ToList(),
+            .HrwfRuleDet = lines.Select(Function(l) (l & "/").Split("/"c)).Select(Function(p, i) New HrwfRuleDetForCreationDto With {.SeqNo = i + 1, .Variable = p(0), .Operator = p(1), .LoValue = p(2), .HiValue = p(3)}).ToList(),
             .HrwfRuleAcct = New List(Of HrwfRuleAcctForCreationDto) From {New HrwfRuleAcctForCreationDto With {.SeqNo = 1, .Acctclass = "01???????????"}}}))
     End Sub
 
