@@ -112,8 +112,17 @@ Namespace TELTANORSystem.GUI.Controls
             If RowIndex > 0 Then GoToRow(RowIndex - 1)
         End Sub
 
+        ''' <summary>
+        ''' Ends an edit, then removes a row; on a bound grid, its record leaves the list (Mono's grid
+        ''' would drop only the row, and end the edit in the row that takes its place).
+        ''' </summary>
         Public Sub RemoveRow(row As Integer)
-            Rows.RemoveAt(row)
+            EndEdit()
+            If DataSource IsNot Nothing Then
+                CType(BindingContext(DataSource, DataMember), CurrencyManager).RemoveAt(row)
+            Else
+                Rows.RemoveAt(row)
+            End If
             RaiseEvent Dirty("RemoveRow")
         End Sub
 
@@ -159,19 +168,66 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), cancel)
         End Sub
 
+        ''' <summary>
+        ''' A combo cell keeps the value of the item chosen in it, and a value that code puts in the
+        ''' combo cell being edited shows in its editor, as on .NET (Mono's grid commits the editor's
+        ''' displayed text, even when the user changed nothing).
+        ''' </summary>
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            Dim box As ComboBox = TryCast(EditingControl, ComboBox)
+            If box IsNot Nothing AndAlso box.ValueMember <> "" AndAlso CurrentCell IsNot Nothing _
+                AndAlso CurrentCell.RowIndex = e.RowIndex AndAlso CurrentCell.ColumnIndex = e.ColumnIndex Then
+                If box.SelectedIndex >= 0 AndAlso TypeOf CurrentCell.Value Is String AndAlso CStr(CurrentCell.Value) = box.Text _
+                    AndAlso Not Equals(CurrentCell.Value, box.SelectedValue) Then
+                    CurrentCell.Value = box.SelectedValue
+                    Return
+                End If
+                If Not Equals(box.SelectedValue, CurrentCell.Value) Then box.SelectedValue = CurrentCell.Value
+            End If
             MyBase.OnCellValueChanged(e)
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
 
+        Private _AddingBoundRow As Boolean
+
+        ''' <summary>
+        ''' On a bound grid, entering the row for new records adds a record to the list and moves to
+        ''' it (Mono's grid keeps it pending, and on a sorted list then adds records without end).
+        ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            MyBase.OnUserAddedRow(e)
+            If DataSource Is Nothing Then
+                MyBase.OnUserAddedRow(e)
+            ElseIf Not _AddingBoundRow Then
+                _AddingBoundRow = True
+                Try
+                    Dim manager As CurrencyManager = CType(BindingContext(DataSource, DataMember), CurrencyManager)
+                    Dim list As IBindingList = CType(manager.List, IBindingList)
+                    Dim item As Object = list.AddNew()
+                    If TypeOf item Is IEditableObject Then CType(item, IEditableObject).EndEdit()
+                    If TypeOf list Is ICancelAddNew Then CType(list, ICancelAddNew).EndNew(list.IndexOf(item))
+                    manager.Refresh()
+                    manager.Position = list.IndexOf(item)
+                Finally
+                    _AddingBoundRow = False
+                End Try
+            Else
+                Return
+            End If
             RaiseEvent Dirty("UserAddedRow")
         End Sub
 
         Protected Overrides Sub OnUserDeletedRow(e As DataGridViewRowEventArgs)
             MyBase.OnUserDeletedRow(e)
             RaiseEvent Dirty("UserDeletedRow")
+        End Sub
+
+        ''' <summary>A column given its data property after the grid is bound gets bound too, as on .NET: the grid rebinds.</summary>
+        Protected Overrides Sub OnColumnDataPropertyNameChanged(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnDataPropertyNameChanged(e)
+            If DataSource Is Nothing Then Return
+            Dim source As Object = DataSource
+            DataSource = Nothing
+            DataSource = source
         End Sub
 
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)

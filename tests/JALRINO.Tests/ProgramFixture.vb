@@ -29,6 +29,7 @@ Public Class ProgramFixture
         Dim typeReady As New ManualResetEventSlim
         Dim uiThread As New Thread(Sub()
                                  Dim unused As Form = EntryPoint._mainForm
+                                 Dim handle As IntPtr = _UiThreadControl.Handle
                                  typeReady.Set()
                                  EntryPoint.main({"WEBAPIURL=" & ApiUrl, "DataPath=" & DataPath})
                              End Sub)
@@ -49,17 +50,23 @@ Public Class ProgramFixture
         End Get
     End Property
 
+    ''' <summary>
+    ''' Made on the program's UI thread; calls go through it (Mono runs an Invoke on the main window
+    ''' on the caller's thread when that window does not know its thread).
+    ''' </summary>
+    Private Shared ReadOnly _UiThreadControl As New Control
+
     Public Shared Function Ui(Of T)(f As Func(Of T)) As T
-        Return CType(MainWindow.Invoke(f), T)
+        Return CType(_UiThreadControl.Invoke(f), T)
     End Function
 
     Public Shared Sub Ui(a As Action)
-        MainWindow.Invoke(a)
+        _UiThreadControl.Invoke(a)
     End Sub
 
     ''' <summary>Starts an action that may open a modal dialog, without waiting for it.</summary>
     Public Shared Sub StartUi(a As Action)
-        MainWindow.BeginInvoke(a)
+        _UiThreadControl.BeginInvoke(a)
     End Sub
 
     Public Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20)
