@@ -169,10 +169,10 @@ Partial Friend Class frmGlobalRoute
 
         Next
 
-        ' The whole set for the selected function goes in one call. A function must be selected,
-        ' since SelectedValue is read with ToString.
+        ' The whole set goes in one call, to the function the grids were loaded and edited for,
+        ' which on a function change is no longer the selected one.
         If (New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteDto)).AddSingleRecord(Of TELTANORNetRestClients.DTO.HRSPay.HrwfGlobalRouteRecForCreationDto)(
-                String.Format("/hrwfqueues/{0}/{1}", GetLogonDistrict, cboFunction.SelectedValue.ToString),
+                String.Format("/hrwfglobalroutes/{0}/{1}", GetLogonDistrict, _oldFunctionValue),
                 rec,
                 strErrorMessage,
                 VALUES) Then
@@ -712,6 +712,9 @@ Partial Friend Class frmGlobalRoute
             .SelectedValue = "$GLOBAL"
 
         End With
+        ' Mono's combo, unlike .NET's, raises no SelectedValueChanged when ValueMember is set, so
+        ' the handler loads "$GLOBAL"'s routes from here.
+        If _oldFunctionValue <> "$GLOBAL" Then cboFunction_SelectedValueChanged(cboFunction, EventArgs.Empty)
 
         Return True
 
@@ -830,6 +833,7 @@ Partial Friend Class frmGlobalRoute
         ' Top-level controls stay disabled until FormHolding(False) runs, from InitialLoadDone or
         ' FinishedUpdating.
         FormHolding(True)
+        InitialLoadDone()
 
     End Sub
     Private Sub cmdChange()
@@ -1097,6 +1101,8 @@ Partial Friend Class frmGlobalRoute
                     _handlecombochange = False
 
                     cboFunction.SelectedValue = _oldFunctionValue
+
+                    Exit Sub
 
                 End If
 
