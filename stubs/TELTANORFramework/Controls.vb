@@ -184,44 +184,83 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), cancel)
         End Sub
 
+        ''' <summary>
+        ''' A value that code puts in the combo cell being edited shows in its editor, as on .NET
+        ''' (Mono's grid would commit the editor's old choice over it when the edit ends).
+        ''' </summary>
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            Dim box As ComboBox = TryCast(EditingControl, ComboBox)
+            If box IsNot Nothing AndAlso box.ValueMember <> "" AndAlso CurrentCell IsNot Nothing _
+                AndAlso CurrentCell.RowIndex = e.RowIndex AndAlso CurrentCell.ColumnIndex = e.ColumnIndex Then
+                If e.RowIndex <> NewRowIndex AndAlso Not Equals(CurrentCell.Value, box.Text) AndAlso Not Equals(box.SelectedValue, CurrentCell.Value) Then box.SelectedValue = CurrentCell.Value
+            End If
             MyBase.OnCellValueChanged(e)
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
-
-        Private _EndingNewRowEdit As Boolean
 
         ''' <summary>A combo cell keeps the value of the item picked, as in the framework's grid (Mono's keeps its text).</summary>
         Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
             MyBase.OnCellEndEdit(e)
             _EndingNewRowEdit = e.RowIndex = NewRowIndex
-            Dim combo As DataGridViewComboBoxColumn = TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
-            If combo Is Nothing OrElse combo.DataSource Is Nothing OrElse combo.DisplayMember = combo.ValueMember Then Return
-            ' A new row's cell reads empty until the row is committed, so a bound row is read from its item.
-            Dim list As CurrencyManager = BoundList()
-            Dim field As PropertyDescriptor = If(list Is Nothing OrElse e.RowIndex >= list.Count, Nothing, list.GetItemProperties().Find(combo.DataPropertyName, True))
-            Dim value As Object = If(field Is Nothing, Me(e.ColumnIndex, e.RowIndex).Value, field.GetValue(list.List(e.RowIndex)))
-            For Each item As Object In ListBindingHelper.GetList(combo.DataSource)
-                Dim members As PropertyDescriptorCollection = TypeDescriptor.GetProperties(item)
-                If Not Equals(members(combo.DisplayMember).GetValue(item), value) Then Continue For
-                value = members(combo.ValueMember).GetValue(item)
-                If field Is Nothing Then Me(e.ColumnIndex, e.RowIndex).Value = value Else field.SetValue(list.List(e.RowIndex), value)
-                Return
-            Next
+            KeepItemValues(e.RowIndex, e.ColumnIndex)
         End Sub
 
         ''' <summary>
+        ''' Puts the value of the item picked in a row's combo cell (all of an unbound row's, whose new
+        ''' row reads empty until Mono has added it: that row is done when the next one starts).
+        ''' </summary>
+        Private Sub KeepItemValues(row As Integer, column As Integer)
+            Dim list As CurrencyManager = BoundList()
+            If row < 0 OrElse row >= Rows.Count Then Return
+            For Each combo As DataGridViewComboBoxColumn In Columns.OfType(Of DataGridViewComboBoxColumn)().Where(Function(c) c.Index = column OrElse list Is Nothing)
+                If combo.DataSource Is Nothing OrElse combo.DisplayMember = combo.ValueMember Then Continue For
+                ' A new row's cell reads empty until the row is committed, so a bound row is read from its item.
+                Dim field As PropertyDescriptor = If(list Is Nothing OrElse row >= list.Count, Nothing, list.GetItemProperties().Find(combo.DataPropertyName, True))
+                Dim value As Object = If(field Is Nothing, Me(combo.Index, row).Value, field.GetValue(list.List(row)))
+                For Each item As Object In ListBindingHelper.GetList(combo.DataSource)
+                    Dim members As PropertyDescriptorCollection = TypeDescriptor.GetProperties(item)
+                    If Not Equals(members(combo.DisplayMember).GetValue(item), value) Then Continue For
+                    value = members(combo.ValueMember).GetValue(item)
+                    If field Is Nothing Then Me(combo.Index, row).Value = value Else field.SetValue(list.List(row), value)
+                    Exit For
+                Next
+            Next
+        End Sub
+
+        Private _EndingNewRowEdit As Boolean
+        Private _AddingBoundRow As Boolean
+
+        ''' <summary>
         ''' Mono's grid takes the current cell landing on the new-row line for the user adding a row,
-        ''' and adds an item to the bound list. It lands there when an item is added to an empty list
-        ''' before the grid has a row for it (which left a blank item behind), and when an edit of the
-        ''' new row ends (which failed with 'Index was out of range'). Only the user adds an item.
+        ''' and adds an item to the bound list. It lands there when the program adds an item to the
+        ''' list and the list moves to it (which left a blank item behind), and when an edit of the
+        ''' new row ends (which failed with 'Index was out of range'): only the user adds an item. A
+        ''' grid that edits on entering a cell commits its edits to that item, so there it is kept.
+        ''' On a sorted list Mono's grid keeps the item pending and then adds items without end, so
+        ''' there the item is added to the list and the grid moved to it.
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            Dim list As CurrencyManager = BoundList()
+            Dim manager As CurrencyManager = BoundList()
             Dim ending As Boolean = _EndingNewRowEdit
             _EndingNewRowEdit = False
-            If ending OrElse (list IsNot Nothing AndAlso Rows.Count - 1 < list.Count) Then Return
-            MyBase.OnUserAddedRow(e)
+            Dim listMoved As Boolean = New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "OnListPositionChanged")
+            If _AddingBoundRow OrElse ((ending OrElse listMoved) AndAlso EditMode <> DataGridViewEditMode.EditOnEnter) Then Return
+            Dim list As IBindingList = If(manager Is Nothing, Nothing, TryCast(manager.List, IBindingList))
+            If list IsNot Nothing AndAlso list.IsSorted Then
+                _AddingBoundRow = True
+                Try
+                    Dim item As Object = list.AddNew()
+                    If TypeOf item Is IEditableObject Then CType(item, IEditableObject).EndEdit()
+                    If TypeOf list Is ICancelAddNew Then CType(list, ICancelAddNew).EndNew(list.IndexOf(item))
+                    manager.Refresh()
+                    manager.Position = list.IndexOf(item)
+                Finally
+                    _AddingBoundRow = False
+                End Try
+            Else
+                If manager Is Nothing Then KeepItemValues(Rows.Count - 2, -1)
+                MyBase.OnUserAddedRow(e)
+            End If
             RaiseEvent Dirty("UserAddedRow")
         End Sub
 
@@ -246,7 +285,7 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
             Dim column As DataGridViewComboBoxColumn = If(e.ColumnIndex < 0, Nothing, TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn))
             If column IsNot Nothing AndAlso column.DataSource IsNot Nothing AndAlso column.ValueMember <> "" AndAlso e.Value IsNot Nothing Then
-                Dim item As Object = ListBindingHelper.GetList(column.DataSource).Cast(Of Object).
+                Dim item As Object = CType(ListBindingHelper.GetList(column.DataSource), IEnumerable).Cast(Of Object).
                     FirstOrDefault(Function(i) Convert.ToString(TypeDescriptor.GetProperties(i)(column.ValueMember).GetValue(i)) = e.Value.ToString())
                 e.Value = If(item Is Nothing, "", TypeDescriptor.GetProperties(item)(column.DisplayMember).GetValue(item))
                 e.FormattingApplied = True

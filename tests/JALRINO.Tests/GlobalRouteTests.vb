@@ -5,6 +5,7 @@ Imports TELTANORNetRestClients.DTO.HRSPay
 ''' <summary>frmGlobalRoute's jobs, opened from the main window's Global Routes button, against the API stand-in.</summary>
 <Collection("Program")>
 Public Class GlobalRouteTests
+    Inherits ProgramTest
     Private Const UnsavedQuestion As String = "You have unsaved changes in this form. Do you want to save them before moving to another record?"
 
     <Fact>

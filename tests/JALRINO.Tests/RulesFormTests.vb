@@ -8,6 +8,7 @@ Imports TELTANORSystem.TELTANORNetBase
 ''' <summary>The rules form's jobs, opened from the main window against the HR workflow API stand-in.</summary>
 <Collection("Program")>
 Public Class RulesFormTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub InspectShowsTheRuleItsLinesAndMasksReadOnlyAndMovesThroughTheList()

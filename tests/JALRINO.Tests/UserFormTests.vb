@@ -259,7 +259,10 @@ Public Class UserFormTests
 
     ''' <summary>Fills the grid's row for new records, picking each value given from its combo cell (Nothing leaves a cell untouched).</summary>
     Private Shared Sub AddRow(grid As DataGridView, ParamArray values() As String)
+        ' Mono's grid leaves the current cell on the new-row line when its rows are reloaded, where
+        ' an edit adds no row, so the user first clicks another row.
         Dim row As Integer = Ui(Function() grid.NewRowIndex)
+        If row > 0 Then Ui(Sub() grid.CurrentCell = grid(0, 0))
         For c As Integer = 0 To values.Length - 1
             If values(c) IsNot Nothing Then Pick(grid, c, values(c), row)
         Next
