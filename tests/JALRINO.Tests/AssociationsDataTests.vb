@@ -161,9 +161,7 @@ Public Class AssociationsDataTests
     End Function
 
     Private Shared Function Stored(key As String) As HrwfAssociationDto
-        Dim list As List(Of HrwfAssociationDto) = Nothing
-        Api.GetListOfRecords("/hrwfassociations/1", list, "")
-        Return list.Single(Function(a) a.FunctionId & "/" & a.AssociationType & "/" & a.AssociationId = key)
+        Return ApiRecords(Of HrwfAssociationDto)("/hrwfassociations/1").Single(Function(a) a.FunctionId & "/" & a.AssociationType & "/" & a.AssociationId = key)
     End Function
 
     Private Shared Function Flags(record As HrwfAssociationDto) As String()

@@ -108,8 +108,6 @@ Public Class FunctionDataTests
     End Function
 
     Private Shared Function Stored(id As String) As HrwfFunctionDto
-        Dim list As List(Of HrwfFunctionDto) = Nothing
-        Api.GetListOfRecords("/hrwffunctions/1", list, "")
-        Return list.SingleOrDefault(Function(f) f.FunctionId = id)
+        Return ApiRecords(Of HrwfFunctionDto)("/hrwffunctions/1").SingleOrDefault(Function(f) f.FunctionId = id)
     End Function
 End Class

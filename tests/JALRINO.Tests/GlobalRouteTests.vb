@@ -208,9 +208,7 @@ Public Class GlobalRouteTests
 
     ''' <summary>A function's global routes in the API, as "group seq route".</summary>
     Private Shared Function ApiRoutes(functionId As String) As String()
-        Dim list As List(Of HrwfGlobalRouteDto) = Nothing
-        Assert.True(New WebApiSyncCalls(Of HrwfGlobalRouteDto)().GetListOfRecords("/hrwfglobalroutes/1/" & functionId, list, ""))
-        Return list.Select(Function(r) r.GroupId & " " & r.SeqNo & " " & r.RouteId).ToArray()
+        Return ApiRecords(Of HrwfGlobalRouteDto)("/hrwfglobalroutes/1/" & functionId).Select(Function(r) r.GroupId & " " & r.SeqNo & " " & r.RouteId).ToArray()
     End Function
 
     ''' <summary>Puts a function's global routes back, each given as "group route".</summary>

@@ -222,8 +222,6 @@ Public Class GroupFormTests
     End Sub
 
     Private Shared Function Group(id As String) As HrwfGroupDto
-        Dim groups As List(Of HrwfGroupDto) = Nothing
-        Assert.True(New WebApiSyncCalls(Of HrwfGroupDto)().GetListOfRecords("/hrwfgroups/1", groups, ""))
-        Return groups.FirstOrDefault(Function(g) g.GroupId = id)
+        Return ApiRecords(Of HrwfGroupDto)("/hrwfgroups/1").FirstOrDefault(Function(g) g.GroupId = id)
     End Function
 End Class

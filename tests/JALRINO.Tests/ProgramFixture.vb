@@ -131,6 +131,13 @@ Public Class ProgramFixture
            End Sub)
     End Sub
 
+    ''' <summary>A master file's records as the API stand-in holds them.</summary>
+    Public Shared Function ApiRecords(Of T)(path As String) As List(Of T)
+        Dim list As List(Of T) = Nothing
+        Assert.True(New TELTANORNetRestClients.WebApiSyncCalls(Of T)().GetListOfRecords(path, list, ""))
+        Return list
+    End Function
+
     ''' <summary>Selects the main grid's row whose id (column 1) is the given one.</summary>
     Public Shared Sub SelectRecord(id As String)
         SelectRow(Ui(Function() MainWindow.qgResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value).Trim() = id).Index))

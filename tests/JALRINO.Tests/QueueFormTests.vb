@@ -296,9 +296,7 @@ Public Class QueueFormTests
     End Sub
 
     Private Shared Function GetQueue(id As String) As HrwfQueueDto
-        Dim list As List(Of HrwfQueueDto) = Nothing
-        Assert.True(New WebApiSyncCalls(Of HrwfQueueDto)().GetListOfRecords("/hrwfqueues/1", list, ""))
-        Return list.FirstOrDefault(Function(q) q.QueueId = id)
+        Return ApiRecords(Of HrwfQueueDto)("/hrwfqueues/1").FirstOrDefault(Function(q) q.QueueId = id)
     End Function
 
     Private Shared Sub DeleteQueue(id As String)

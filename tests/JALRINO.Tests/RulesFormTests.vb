@@ -291,8 +291,6 @@ Public Class RulesFormTests
     End Sub
 
     Private Shared Function Rule(id As String) As HrwfRuleDto
-        Dim list As List(Of HrwfRuleDto) = Nothing
-        Assert.True(New WebApiSyncCalls(Of HrwfRuleDto)().GetListOfRecords("/hrwfrules/1", list, ""))
-        Return list.FirstOrDefault(Function(r) r.RuleId = id)
+        Return ApiRecords(Of HrwfRuleDto)("/hrwfrules/1").FirstOrDefault(Function(r) r.RuleId = id)
     End Function
 End Class

@@ -284,9 +284,7 @@ Public Class UserFormTests
     End Function
 
     Private Shared Function ApiUser(id As String) As HrwfUserDto
-        Dim list As List(Of HrwfUserDto) = Nothing
-        Assert.True(New WebApiSyncCalls(Of HrwfUserDto)().GetListOfRecords("/hrwfusers/1", list, ""))
-        Return list.FirstOrDefault(Function(u) u.UserId = id)
+        Return ApiRecords(Of HrwfUserDto)("/hrwfusers/1").FirstOrDefault(Function(u) u.UserId = id)
     End Function
 
     ''' <summary>Adds a user of the tests' own: in groups HRSTAFF and PAYROLL, queues HRQ, PAYQ and APPRQ.</summary>
