@@ -191,9 +191,8 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
             Dim box As ComboBox = TryCast(EditingControl, ComboBox)
             If box IsNot Nothing AndAlso box.ValueMember <> "" AndAlso CurrentCell IsNot Nothing _
-                AndAlso CurrentCell.RowIndex = e.RowIndex AndAlso CurrentCell.ColumnIndex = e.ColumnIndex Then
-                If e.RowIndex <> NewRowIndex AndAlso Not Equals(CurrentCell.Value, box.Text) AndAlso Not Equals(box.SelectedValue, CurrentCell.Value) Then box.SelectedValue = CurrentCell.Value
-            End If
+                AndAlso CurrentCell.RowIndex = e.RowIndex AndAlso CurrentCell.ColumnIndex = e.ColumnIndex AndAlso e.RowIndex <> NewRowIndex _
+                AndAlso Not Equals(CurrentCell.Value, box.Text) AndAlso Not Equals(box.SelectedValue, CurrentCell.Value) Then box.SelectedValue = CurrentCell.Value
             MyBase.OnCellValueChanged(e)
             If e.RowIndex >= 0 Then RaiseEvent Dirty("CellValueChanged")
         End Sub
@@ -216,16 +215,19 @@ Namespace TELTANORSystem.GUI.Controls
                 If combo.DataSource Is Nothing OrElse combo.DisplayMember = combo.ValueMember Then Continue For
                 ' A new row's cell reads empty until the row is committed, so a bound row is read from its item.
                 Dim field As PropertyDescriptor = If(list Is Nothing OrElse row >= list.Count, Nothing, list.GetItemProperties().Find(combo.DataPropertyName, True))
-                Dim value As Object = If(field Is Nothing, Me(combo.Index, row).Value, field.GetValue(list.List(row)))
-                For Each item As Object In ListBindingHelper.GetList(combo.DataSource)
-                    Dim members As PropertyDescriptorCollection = TypeDescriptor.GetProperties(item)
-                    If Not Equals(members(combo.DisplayMember).GetValue(item), value) Then Continue For
-                    value = members(combo.ValueMember).GetValue(item)
-                    If field Is Nothing Then Me(combo.Index, row).Value = value Else field.SetValue(list.List(row), value)
-                    Exit For
-                Next
+                Dim text As String = TryCast(If(field Is Nothing, Me(combo.Index, row).Value, field.GetValue(list.List(row))), String)
+                Dim item As Object = If(text Is Nothing, Nothing, ItemOf(combo, combo.DisplayMember, text))
+                If item Is Nothing Then Continue For
+                Dim value As Object = TypeDescriptor.GetProperties(item)(combo.ValueMember).GetValue(item)
+                If field Is Nothing Then Me(combo.Index, row).Value = value Else field.SetValue(list.List(row), value)
             Next
         End Sub
+
+        ''' <summary>The item of a combo column's list whose member reads as the text given, or Nothing.</summary>
+        Private Shared Function ItemOf(combo As DataGridViewComboBoxColumn, member As String, text As String) As Object
+            Return CType(ListBindingHelper.GetList(combo.DataSource), IEnumerable).Cast(Of Object).
+                FirstOrDefault(Function(i) Convert.ToString(TypeDescriptor.GetProperties(i)(member).GetValue(i)) = text)
+        End Function
 
         Private _EndingNewRowEdit As Boolean
         Private _AddingBoundRow As Boolean
@@ -285,8 +287,7 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
             Dim column As DataGridViewComboBoxColumn = If(e.ColumnIndex < 0, Nothing, TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn))
             If column IsNot Nothing AndAlso column.DataSource IsNot Nothing AndAlso column.ValueMember <> "" AndAlso e.Value IsNot Nothing Then
-                Dim item As Object = CType(ListBindingHelper.GetList(column.DataSource), IEnumerable).Cast(Of Object).
-                    FirstOrDefault(Function(i) Convert.ToString(TypeDescriptor.GetProperties(i)(column.ValueMember).GetValue(i)) = e.Value.ToString())
+                Dim item As Object = ItemOf(column, column.ValueMember, e.Value.ToString())
                 e.Value = If(item Is Nothing, "", TypeDescriptor.GetProperties(item)(column.DisplayMember).GetValue(item))
                 e.FormattingApplied = True
             End If
