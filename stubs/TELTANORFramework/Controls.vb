@@ -178,6 +178,23 @@ Namespace TELTANORSystem.GUI.Controls
             End Try
         End Sub
 
+        ''' <summary>A cell still being edited is committed when the grid is validated, as in the framework's grid (and .NET's).</summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            If IsCurrentCellInEditMode Then EndEdit(DataGridViewDataErrorContexts.LeaveControl)
+            MyBase.OnValidating(e)
+        End Sub
+
+        ''' <summary>
+        ''' The cell editor taking the focus is part of the grid, which raises no LostFocus for it as
+        ''' the framework's grid does not (Mono's did, and a form ending the edit there disposed the
+        ''' editor being clicked).
+        ''' </summary>
+        Protected Overrides Sub OnLostFocus(e As EventArgs)
+            Dim container As ContainerControl = TryCast(FindForm(), ContainerControl)
+            If EditingControl IsNot Nothing AndAlso container IsNot Nothing AndAlso container.ActiveControl Is EditingControl Then Return
+            MyBase.OnLostFocus(e)
+        End Sub
+
         Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
             MyBase.OnCellValidating(e)
             Dim cancel As Boolean = e.Cancel
@@ -230,41 +247,87 @@ Namespace TELTANORSystem.GUI.Controls
         End Function
 
         Private _EndingNewRowEdit As Boolean
-        Private _AddingBoundRow As Boolean
+        Private _AddingRow As Boolean
 
         ''' <summary>
-        ''' Mono's grid takes the current cell landing on the new-row line for the user adding a row,
-        ''' and adds an item to the bound list. It lands there when the program adds an item to the
-        ''' list and the list moves to it (which left a blank item behind), and when an edit of the
-        ''' new row ends (which failed with 'Index was out of range'): only the user adds an item. A
-        ''' grid that edits on entering a cell commits its edits to that item, so there it is kept.
-        ''' On a sorted list Mono's grid keeps the item pending and then adds items without end, so
-        ''' there the item is added to the list and the grid moved to it.
+        ''' Mono's grid takes the current cell landing on the new-row line for the user adding a row.
+        ''' A bound grid that does not edit on entering a cell gets its row when an edit begins there
+        ''' (OnCellBeginEdit): Mono's would add an item that it keeps pending, and that it lost or
+        ''' failed on ('Index was out of range') when the program refilled the list or the user went
+        ''' on to another row. An unbound grid lands there when an edit of the new row ends: only the
+        ''' user starts a row.
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            Dim manager As CurrencyManager = BoundList()
+            Dim bound As Boolean = BoundList() IsNot Nothing
             Dim ending As Boolean = _EndingNewRowEdit
             _EndingNewRowEdit = False
-            Dim listMoved As Boolean = New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "OnListPositionChanged")
-            If _AddingBoundRow OrElse ((ending OrElse listMoved) AndAlso EditMode <> DataGridViewEditMode.EditOnEnter) Then Return
-            Dim list As IBindingList = If(manager Is Nothing, Nothing, TryCast(manager.List, IBindingList))
-            If list IsNot Nothing AndAlso list.IsSorted Then
-                _AddingBoundRow = True
-                Try
-                    Dim item As Object = list.AddNew()
-                    If TypeOf item Is IEditableObject Then CType(item, IEditableObject).EndEdit()
-                    If TypeOf list Is ICancelAddNew Then CType(list, ICancelAddNew).EndNew(list.IndexOf(item))
-                    manager.Refresh()
-                    manager.Position = list.IndexOf(item)
-                Finally
-                    _AddingBoundRow = False
-                End Try
-            Else
-                If manager Is Nothing Then KeepItemValues(Rows.Count - 2, -1)
+            If EditMode = DataGridViewEditMode.EditOnEnter OrElse Not (ending OrElse bound) Then
+                If Not bound Then KeepItemValues(Rows.Count - 2, -1)
                 MyBase.OnUserAddedRow(e)
+                RaiseEvent Dirty("UserAddedRow")
+            ElseIf bound AndAlso CurrentCell IsNot Nothing AndAlso CurrentCell.OwningRow IsNot e.Row Then
+                ' Entering the line moved the list to its last item, and the grid with it: it goes back.
+                CurrentCell = e.Row.Cells(CurrentCell.ColumnIndex)
             End If
+        End Sub
+
+        Private _Clicking As Boolean
+        Private _AddOnColumn As Integer = -1
+
+        ''' <summary>
+        ''' An edit begun on a bound grid's new-row line adds the row's item to the list, committed, and
+        ''' edits the item's row, so that the row and the value picked are in the list the form reads.
+        ''' A click goes on with the row it hit (a sorted list moves the item), so there the row is
+        ''' added once the click is done.
+        ''' </summary>
+        Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
+            Dim manager As CurrencyManager = BoundList()
+            Dim list As IBindingList = If(manager Is Nothing, Nothing, TryCast(manager.List, IBindingList))
+            If list Is Nothing OrElse _AddingRow OrElse EditMode = DataGridViewEditMode.EditOnEnter OrElse NewRowIndex < list.Count OrElse CurrentCell.OwningRow IsNot Rows.SharedRow(NewRowIndex) Then
+                MyBase.OnCellBeginEdit(e)
+                Return
+            End If
+            e.Cancel = True
+            If _Clicking Then _AddOnColumn = e.ColumnIndex Else AddRowAndEdit(e.ColumnIndex)
+        End Sub
+
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            _Clicking = True
+            Try
+                MyBase.OnMouseDown(e)
+            Finally
+                _Clicking = False
+            End Try
+            Dim column As Integer = _AddOnColumn
+            _AddOnColumn = -1
+            If column >= 0 Then AddRowAndEdit(column)
+        End Sub
+
+        Private Sub AddRowAndEdit(column As Integer)
+            Dim manager As CurrencyManager = BoundList()
+            Dim list As IBindingList = CType(manager.List, IBindingList)
+            _AddingRow = True
+            Try
+                Dim item As Object = list.AddNew()
+                If TypeOf item Is IEditableObject Then CType(item, IEditableObject).EndEdit()
+                If TypeOf list Is ICancelAddNew Then CType(list, ICancelAddNew).EndNew(IndexIn(list, item))
+                manager.Refresh()
+                CurrentCell = Me(column, IndexIn(list, item))
+                BeginEdit(True)
+            Finally
+                _AddingRow = False
+            End Try
             RaiseEvent Dirty("UserAddedRow")
         End Sub
+
+        ''' <summary>Where an item stands in a list: a table view's item by its row, as a sorted view moves it.</summary>
+        Private Shared Function IndexIn(list As IList, item As Object) As Integer
+            Dim row As DataRow = If(TypeOf item Is DataRowView, CType(item, DataRowView).Row, Nothing)
+            For i As Integer = 0 To list.Count - 1
+                If list(i) Is item OrElse (row IsNot Nothing AndAlso TypeOf list(i) Is DataRowView AndAlso CType(list(i), DataRowView).Row Is row) Then Return i
+            Next
+            Return -1
+        End Function
 
         Protected Overrides Sub OnUserDeletedRow(e As DataGridViewRowEventArgs)
             MyBase.OnUserDeletedRow(e)
@@ -279,8 +342,17 @@ Namespace TELTANORSystem.GUI.Controls
             Dim list As ComboBox = TryCast(e.Control, ComboBox)
             If list IsNot Nothing AndAlso Convert.ToString(CurrentCell.Value) = "" Then list.SelectedIndex = -1 Else If list IsNot Nothing Then list.SelectedValue = CurrentCell.Value
             MyBase.OnEditingControlShowing(e)
+            If list IsNot Nothing Then
+                RemoveHandler list.SelectionChangeCommitted, AddressOf CommitPick
+                AddHandler list.SelectionChangeCommitted, AddressOf CommitPick
+            End If
             Dim box As TextBox = TryCast(e.Control, TextBox)
             RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
+        End Sub
+
+        ''' <summary>A value the user picks in a drop-down cell goes into the cell and its row at once, as in the framework's grid.</summary>
+        Private Sub CommitPick(sender As Object, e As EventArgs)
+            If IsCurrentCellInEditMode AndAlso CommitEdit(DataGridViewDataErrorContexts.Commit) Then KeepItemValues(CurrentCell.RowIndex, CurrentCell.ColumnIndex)
         End Sub
 
         ''' <summary>A combo cell shows its item's text, as on .NET (Mono shows the value); a value with no item shows blank.</summary>

@@ -164,6 +164,24 @@ Public Class GlobalRouteTests
     End Sub
 
     <Fact>
+    Public Sub RoutesPickedAndStillBeingEditedAreMovedAndSaved()
+        Dim form As frmGlobalRoute = OpenGlobalRoutes()
+        Try
+            ChooseFunction(form, "EXTRA")
+            Ui(Sub() ClickItem(form.tsbChange))
+            PickInCell(form.qgBegRoutes, 0, 0, "RTHR")
+            PickInCell(form.qgBegRoutes, 0, 1, "RTPAY")
+            Ui(Sub() ClickItem(form.tsbMoveUp))
+            PickInCell(form.qgEndRoutes, 0, 0, "RTHR")
+            Ui(Sub() ClickItem(form.tsbSave))
+            Assert.Equal({"$GLOBAL$BEG 1 RTPAY", "$GLOBAL$BEG 2 RTHR", "$GLOBAL$END 1 RTHR"}, ApiRoutes("EXTRA"))
+        Finally
+            Ui(Sub() ClickItem(form.tsbClose))
+            SetApiRoutes("EXTRA")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PrintWritesAnImageOfTheForm()
         Dim prints As String = Path.Combine(DataPath, "HRCLERK", "Prints")
         Dim form As frmGlobalRoute = OpenGlobalRoutes()

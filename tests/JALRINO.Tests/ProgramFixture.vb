@@ -138,6 +138,20 @@ Public Class ProgramFixture
         Return list
     End Function
 
+    ''' <summary>
+    ''' Picks a value in a grid's drop-down cell as the user does: a click makes the cell current, a
+    ''' second click edits it, and the value is chosen in its list; the edit is left open.
+    ''' </summary>
+    Public Shared Sub PickInCell(grid As DataGridView, column As Integer, row As Integer, value As String)
+        Ui(Sub()
+               grid.CurrentCell = grid(column, row)
+               grid.BeginEdit(True)
+               Dim box As ComboBox = CType(grid.EditingControl, ComboBox)
+               box.SelectedValue = value
+               GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {EventArgs.Empty})
+           End Sub)
+    End Sub
+
     ''' <summary>Selects the main grid's row whose id (column 1) is the given one.</summary>
     Public Shared Sub SelectRecord(id As String)
         SelectRow(Ui(Function() MainWindow.qgResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value).Trim() = id).Index))

@@ -56,6 +56,24 @@ Public Class QueueFormTests
     End Sub
 
     <Fact>
+    Public Sub UsersPickedInTheNewRowAreKeptWhenTheUserClicksElsewhereAndSaved()
+        AddQueue("QPICK", "ADAMS")
+        Try
+            Dim form As frmQueueData = Open(Function() MainWindow.tsbChange, "QPICK")
+            For Each user As String In {"BAKER", "CLARK"}
+                Dim row As Integer = Ui(Function() form.qgUsers.NewRowIndex)
+                PickInCell(form.qgUsers, 0, row, user)
+                PickInCell(form.qgUsers, 1, row, "Y")
+                Save(form, "Update Successful")
+            Next
+            Assert.Equal({"ADAMS", "BAKER", "CLARK"}, GetQueue("QPICK").HrwfQueueUser.Select(Function(u) u.UserId))
+            CloseForm(form)
+        Finally
+            DeleteQueue("QPICK")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SaveLeavesOutAUserRowLeftBlankAboveOthers()
         AddQueue("QBLANK", "ADAMS", "BAKER")
         Try

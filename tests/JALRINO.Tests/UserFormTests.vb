@@ -73,6 +73,28 @@ Public Class UserFormTests
     End Sub
 
     <Fact>
+    Public Sub ARowAddedAfterNavigationIsKeptAndSaved()
+        CreateUser("EVANS")
+        CreateUser("FOSTER")
+        Ui(Sub() ClickItem(MainWindow.tsbGridRefresh))
+        Dim form As frmUserData = Open("EVANS", MainWindow.tsbChange)
+        Try
+            Ui(Sub() ClickItem(form.tsmNext))
+            Assert.Equal("FOSTER", Ui(Function() CStr(form.cboPeers.SelectedValue)))
+            Dim row As Integer = Ui(Function() form.qgGroups.NewRowIndex)
+            PickInCell(form.qgGroups, 0, row, "HRSTAFF")
+            PickInCell(form.qgGroups, 2, row, "APPRQ")
+            Ui(Sub() ClickItem(form.tsbSave))
+            Assert.Equal("Update Successful", Ui(Function() form.tslUser.Text))
+            Assert.Equal({"HRSTAFF HRQ", "PAYROLL PAYQ", "HRSTAFF APPRQ"}, ApiUser("FOSTER").HrwfUserGroup.Select(Function(g) g.GroupId & " " & g.QueueId).ToArray())
+        Finally
+            CloseForm(form)
+            DeleteUser("EVANS")
+            DeleteUser("FOSTER")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MovingWithUnsavedChangesAsksToSave()
         CreateUser("FOSTER")
         Dim form As frmUserData = Open("FOSTER", MainWindow.tsbChange)
@@ -259,10 +281,7 @@ Public Class UserFormTests
 
     ''' <summary>Fills the grid's row for new records, picking each value given from its combo cell (Nothing leaves a cell untouched).</summary>
     Private Shared Sub AddRow(grid As DataGridView, ParamArray values() As String)
-        ' Mono's grid leaves the current cell on the new-row line when its rows are reloaded, where
-        ' an edit adds no row, so the user first clicks another row.
         Dim row As Integer = Ui(Function() grid.NewRowIndex)
-        If row > 0 Then Ui(Sub() grid.CurrentCell = grid(0, 0))
         For c As Integer = 0 To values.Length - 1
             If values(c) IsNot Nothing Then Pick(grid, c, values(c), row)
         Next
