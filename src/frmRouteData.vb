@@ -73,6 +73,7 @@ Friend Class frmRouteData
         SetupMenuIcons()
         SetupToolbar()
         _DirtyFields = False
+        _CompletedLoad = True
     End Sub
 
     Private Sub SetFormMode()
@@ -583,6 +584,7 @@ Friend Class frmRouteData
         End If
         ' Remove row
         qgRoutes.RemoveRow(_LastGridRow)
+        _DirtyFields = True
     End Sub
     ''' <summary>
     ''' This keeps the row targeted by move and remove in step with the grid's current row. RowEnter
@@ -822,6 +824,7 @@ Friend Class frmRouteData
             Exit Sub
         End If
         If SaveData() Then Me.Close()
+        _SaveClose = False
 
     End Sub
     Private Sub tsmSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSaveClose.Click
@@ -833,6 +836,7 @@ Friend Class frmRouteData
             Exit Sub
         End If
         If SaveData() Then Me.Close()
+        _SaveClose = False
     End Sub
     Private Sub tsbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSave.Click
 
@@ -1471,11 +1475,11 @@ Friend Class frmRouteData
             ElseIf reply = DialogResult.Yes Then
                 ' User wants to save data
                 If ValidateFields() Then
-                    ' Flag that the form is going to be closing after saving
+                    ' Flag that the form is going to be closing after saving; it closes when the
+                    ' save succeeds, and the flag is cleared so a later close asks again.
                     _SaveClose = True
-                    ' The form is not closed here. _SaveClose stays set, so the next close request
-                    ' skips the prompt.
-                    Call SaveData()
+                    If SaveData() Then CloseForm()
+                    _SaveClose = False
                     Exit Sub
                 Else
                     ' Invalid data so cancel close
@@ -1595,10 +1599,11 @@ Friend Class frmRouteData
             Return
         End If
 
-        ' Selection changes are ignored until _CompletedLoad is set, which happens only in
-        ' ShowForm(caller). Binding and initial selection therefore never prompt.
+        ' Selection changes are ignored until _CompletedLoad is set, which the form's Load does.
+        ' Binding and initial selection therefore never prompt.
         If _CompletedLoad Then
 
+            Dim picked As Object = Me.cboPeers.SelectedValue
             If (IsAnythingDirty() And _MyMode = DATA_FORM_MODE.Edit_Mode) Then
                 Dim reply As DialogResult = MessageBox.Show("You have unsaved changes in this form. Do you want to save them before moving to " _
                                                             & "another record?", "Save Dialog", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
@@ -1615,6 +1620,8 @@ Friend Class frmRouteData
                     End If
 
                     Application.DoEvents()
+                    ' The save reloaded the list under the selector; the route picked is shown again.
+                    Me.cboPeers.SelectedValue = picked
                 End If
             End If
             ' The newly selected route becomes the key for the next update and the target of the

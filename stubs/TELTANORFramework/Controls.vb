@@ -350,9 +350,12 @@ Namespace TELTANORSystem.GUI.Controls
             RaiseEvent UserEntryControlGotFocus(If(box Is Nothing, 0, box.MaxLength))
         End Sub
 
-        ''' <summary>A value the user picks in a drop-down cell goes into the cell and its row at once, as in the framework's grid.</summary>
+        ''' <summary>
+        ''' A value the user picks in a drop-down cell ends the cell's edit once the pick is done, so
+        ''' that it is in the cell and its row, as in the framework's grid.
+        ''' </summary>
         Private Sub CommitPick(sender As Object, e As EventArgs)
-            If IsCurrentCellInEditMode AndAlso CommitEdit(DataGridViewDataErrorContexts.Commit) Then KeepItemValues(CurrentCell.RowIndex, CurrentCell.ColumnIndex)
+            BeginInvoke(New Action(Sub() If IsCurrentCellInEditMode Then EndEdit()))
         End Sub
 
         ''' <summary>A combo cell shows its item's text, as on .NET (Mono shows the value); a value with no item shows blank.</summary>
