@@ -250,9 +250,8 @@ Partial Friend Class frmUserData
 				' The form closes only after a successful save.
 				Me.Close()
 			End If
-		Else
-			_SaveClose = False
 		End If
+		_SaveClose = False
 	End Sub
 	Private Sub tsbSave_Click(sender As Object, e As EventArgs) Handles tsmSave.Click, tsbSave.Click
 		' Save form data

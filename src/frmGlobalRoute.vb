@@ -334,11 +334,12 @@ Partial Friend Class frmGlobalRoute
     End Sub
     Private Sub tsbSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSaveClose.Click
 
-        ' Set before the save so DoClose closes without asking. It stays True if the save fails.
+        ' Set before the save so DoClose closes without asking, and cleared after it.
         _SaveClose = True
         If SaveData() = True Then
             DoClose()
         End If
+        _SaveClose = False
 
     End Sub
     Private Sub tsmSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSaveClose.Click
@@ -347,6 +348,7 @@ Partial Friend Class frmGlobalRoute
         If SaveData() = True Then
             DoClose()
         End If
+        _SaveClose = False
 
     End Sub
     Private Sub tsbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSave.Click
@@ -566,6 +568,7 @@ Partial Friend Class frmGlobalRoute
         If qgBegRoutes.Rows(qgBegRoutes.RowIndex).IsNewRow Then Exit Sub
 
         qgBegRoutes.RemoveRow(qgBegRoutes.RowIndex)
+        _IsDirty = True
 
     End Sub
 
@@ -575,6 +578,7 @@ Partial Friend Class frmGlobalRoute
         If qgEndRoutes.Rows(qgEndRoutes.RowIndex).IsNewRow Then Exit Sub
 
         qgEndRoutes.RemoveRow(qgEndRoutes.RowIndex)
+        _IsDirty = True
 
     End Sub
 
@@ -1003,9 +1007,10 @@ Partial Friend Class frmGlobalRoute
                         'Save
 
                         _SaveClose = True
-                        ' Yes only saves and the form stays open; Cancel also leaves it open with
+                        ' Yes closes the form when the save succeeds; Cancel leaves it open with
                         ' its edits.
-                        SaveData()
+                        If SaveData() Then CloseForm()
+                        _SaveClose = False
 
                 End Select
 

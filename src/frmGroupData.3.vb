@@ -698,15 +698,14 @@ Partial Class frmGroupData
     End Sub
 
     ''' <summary>
-    ''' The flag is set before saving and cleared only when validation fails.
+    ''' The flag is set while saving and cleared after, so a failed save leaves the next close asking.
     ''' </summary>
     Private Sub tsbSaveClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbSaveClose.Click, tsmSaveClose.Click
         _SaveClose = True
         If ValidateFields() Then
             If SaveData() Then CloseForm(sender)
-        Else
-            _SaveClose = False
         End If
+        _SaveClose = False
     End Sub
 
     Private Sub tsbSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbSave.Click, tsmSave.Click

@@ -111,10 +111,11 @@ Partial Class frmGroupData
                 _IsBusy = False
             ElseIf Answer = Windows.Forms.DialogResult.Yes Then
                 If Me.ValidateFields = True Then
-                    ' Set before SaveData so that the next DoClose call skips the prompt and
-                    ' closes.
+                    ' Set while SaveData runs; the form closes only when the save succeeds, and
+                    ' the flag is cleared after, so a later close prompts again.
                     _SaveClose = True
-                    Me.SaveData()
+                    If Me.SaveData() Then Me.CloseForm(sender)
+                    _SaveClose = False
                 Else
                     _SaveClose = False
                 End If

@@ -151,13 +151,8 @@ Partial Public Class frmRulesData
         'handle dirty data
         If __isDirty Then
             Dim response As MsgBoxResult = MsgBox("You have unsaved changes on this screen. Do you want to save them before closing?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Save Dialog")
-            ' Yes and Cancel both cancel this close. After Yes, the form closes only through the
-            ' Me.Close in tsbSaveClose_Click once SaveData returns True, and that call runs this
-            ' handler again.
-            e.Cancel = response <> MsgBoxResult.No
-            If response = MsgBoxResult.Yes Then
-                tsbSaveClose_Click(sender, EventArgs.Empty)
-            End If
+            ' Cancel keeps the form; Yes lets this close go ahead only when SaveData returns True.
+            e.Cancel = response = MsgBoxResult.Cancel OrElse (response = MsgBoxResult.Yes AndAlso Not SaveData())
         End If
 
         ' Cleanup and the settings save run only when the close goes ahead.

@@ -479,12 +479,14 @@ Partial Friend Class frmUserData
           Exit Sub
         ElseIf dlgResult = System.Windows.Forms.DialogResult.Yes Then
           If ValidateFields() = True Then
-            ' _SaveClose is set before SaveData, so any later DoClose call closes without
-            ' prompting. This branch never calls CloseForm itself.
+            ' _SaveClose is set while SaveData runs; the form closes only when the save succeeds,
+            ' and the flag is cleared after, so a later close prompts again.
             _SaveClose = True
             If SaveData() = True Then
               _DirtyFields = False
+              Me.CloseForm(sender)
             End If
+            _SaveClose = False
           Else
             ' When validation fails the form stays open with its changes and the flag is cleared,
             ' so the next close prompts again.

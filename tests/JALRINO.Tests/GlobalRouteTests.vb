@@ -191,13 +191,13 @@ Public Class GlobalRouteTests
     End Sub
 
     ''' <summary>Clicks the main window's Global Routes button and gives the window it opens.</summary>
-    Private Shared Function OpenGlobalRoutes() As frmGlobalRoute
+    Friend Shared Function OpenGlobalRoutes() As frmGlobalRoute
         Ui(Sub() ClickItem(MainWindow.tsbGlobalRoutes))
         Return CType(OpenForm("frmGlobalRoute"), frmGlobalRoute)
     End Function
 
     ''' <summary>The route ids a grid shows, top to bottom, without blank rows.</summary>
-    Private Shared Function Routes(grid As DataGridView) As String()
+    Friend Shared Function Routes(grid As DataGridView) As String()
         Return Ui(Function() grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(0).Value)).Where(Function(v) v <> "").ToArray())
     End Function
 
@@ -212,7 +212,7 @@ Public Class GlobalRouteTests
     End Sub
 
     ''' <summary>Clicks a row's cell, which makes it current and edits it, then clicks a row toolbar button.</summary>
-    Private Shared Sub ClickOnRow(grid As DataGridView, row As Integer, button As ToolStripItem)
+    Friend Shared Sub ClickOnRow(grid As DataGridView, row As Integer, button As ToolStripItem)
         Ui(Sub()
                grid.CurrentCell = grid(0, row)
                grid.BeginEdit(True)
@@ -225,12 +225,12 @@ Public Class GlobalRouteTests
     End Sub
 
     ''' <summary>A function's global routes in the API, as "group seq route".</summary>
-    Private Shared Function ApiRoutes(functionId As String) As String()
+    Friend Shared Function ApiRoutes(functionId As String) As String()
         Return ApiRecords(Of HrwfGlobalRouteDto)("/hrwfglobalroutes/1/" & functionId).Select(Function(r) r.GroupId & " " & r.SeqNo & " " & r.RouteId).ToArray()
     End Function
 
     ''' <summary>Puts a function's global routes back, each given as "group route".</summary>
-    Private Shared Sub SetApiRoutes(functionId As String, ParamArray routes As String())
+    Friend Shared Sub SetApiRoutes(functionId As String, ParamArray routes As String())
         Dim body As New HrwfGlobalRouteRecForCreationDto
         For Each r As String In routes
             body.GlobalRoutes.Add(New HrwfGlobalRouteForCreationDto With {.GroupId = r.Split(" "c)(0), .RouteId = r.Split(" "c)(1), .SeqNo = "1"})

@@ -178,7 +178,7 @@ Public Class GroupFormTests
     End Sub
 
     ''' <summary>Selects the Groups node (and a group) and opens the form with a main window item.</summary>
-    Private Shared Function Open(item As Func(Of ToolStripItem), Optional groupId As String = Nothing) As frmGroupData
+    Friend Shared Function Open(item As Func(Of ToolStripItem), Optional groupId As String = Nothing) As frmGroupData
         ClickNode("NodeGroups")
         If groupId IsNot Nothing Then SelectRecord(groupId)
         Ui(Sub() ClickItem(item()))
@@ -213,7 +213,7 @@ Public Class GroupFormTests
            End Sub)
     End Sub
 
-    Private Shared Sub AddGroup(id As String, users As String(), routes As String())
+    Friend Shared Sub AddGroup(id As String, users As String(), routes As String())
         Dim group As New HrwfGroupDto With {.GroupId = id, .Name = "Group " & id, .NameAbbr = "G", .QueueId = "HRQ"}
         group.HrwfUserGroup.AddRange(users.Select(Function(u, i) New HrwfUserGroupDto With {.UserId = u, .SeqNo = (i + 1).ToString()}))
         group.HrwfFuncRoute.AddRange(routes.Select(Function(r, i) New HrwfFuncRouteDto With {.RouteId = r.Split("|"c)(0), .FunctionId = r.Split("|"c)(1), .SeqNo = i + 1}))
@@ -221,7 +221,7 @@ Public Class GroupFormTests
         Assert.True(New WebApiSyncCalls(Of HrwfGroupDto)().AddSingleRecord("/hrwfgroups/1", added, "", group))
     End Sub
 
-    Private Shared Function Group(id As String) As HrwfGroupDto
+    Friend Shared Function Group(id As String) As HrwfGroupDto
         Return ApiRecords(Of HrwfGroupDto)("/hrwfgroups/1").FirstOrDefault(Function(g) g.GroupId = id)
     End Function
 End Class

@@ -182,7 +182,7 @@ Public Class RulesFormTests
     End Sub
 
     ''' <summary>Opens the form from the main window with the rule selected, as the user does.</summary>
-    Private Shared Function Open(item As ToolStripItem, Optional id As String = Nothing) As frmRulesData
+    Friend Shared Function Open(item As ToolStripItem, Optional id As String = Nothing) As frmRulesData
         Threading.Thread.Sleep(500) ' lets the main window finish painting: Mono's grid can fail to paint one being reloaded
         WaitFor(Function() Ui(Function() MainWindow.Enabled AndAlso MainWindow.treeMain.Enabled))
         ClickNode("NodeRules")
@@ -209,7 +209,7 @@ Public Class RulesFormTests
     End Function
 
     ''' <summary>Waits for the form to be gone and the main window back in Lookup, and for the X server to drop its windows.</summary>
-    Private Shared Sub Gone(f As frmRulesData)
+    Friend Shared Sub Gone(f As frmRulesData)
         WaitFor(Function() Ui(Function() f.IsDisposed AndAlso MainWindow.ProgMode = modMain.Program_Modes.Lookup))
         Threading.Thread.Sleep(500)
     End Sub
@@ -282,7 +282,7 @@ Public Class RulesFormTests
     End Sub
 
     ''' <summary>Adds a rule through the API: lines as "VARIABLE/OP/LO[/HI]", one account mask.</summary>
-    Private Shared Sub CreateRule(id As String, ParamArray lines As String())
+    Friend Shared Sub CreateRule(id As String, ParamArray lines As String())
         Dim created As HrwfRuleDto = Nothing
         Assert.True(New WebApiSyncCalls(Of HrwfRuleDto)().AddSingleRecord("/hrwfrules/1", created, "", New HrwfRuleForCreationDto With {
             .RuleId = id, .Name = "To change", .NameAbbr = "CHG", .MiscFlag01 = "T", .MiscFlag02 = "C", .MiscFlag03 = "S",
@@ -290,7 +290,7 @@ Public Class RulesFormTests
             .HrwfRuleAcct = New List(Of HrwfRuleAcctForCreationDto) From {New HrwfRuleAcctForCreationDto With {.SeqNo = 1, .Acctclass = "01???????????"}}}))
     End Sub
 
-    Private Shared Function Rule(id As String) As HrwfRuleDto
+    Friend Shared Function Rule(id As String) As HrwfRuleDto
         Return ApiRecords(Of HrwfRuleDto)("/hrwfrules/1").FirstOrDefault(Function(r) r.RuleId = id)
     End Function
 End Class

@@ -249,7 +249,7 @@ Public Class UserFormTests
     ' ---- helpers ----
 
     ''' <summary>Selects the user in the main window, clicks the item and gives the form it opens.</summary>
-    Private Shared Function Open(userId As String, item As ToolStripItem) As frmUserData
+    Friend Shared Function Open(userId As String, item As ToolStripItem) As frmUserData
         ClickNode("NodeUsers")
         Ui(Sub() MainWindow.qgResults.CurrentCell = Nothing)
         SelectRecord(userId)
@@ -274,7 +274,7 @@ Public Class UserFormTests
     End Function
 
     ''' <summary>Edits a field as the user does: it gets the focus, then the change (its binding takes it when the focus leaves).</summary>
-    Private Shared Sub Enter(field As Control, change As Action)
+    Friend Shared Sub Enter(field As Control, change As Action)
         field.Focus()
         change()
     End Sub
@@ -302,12 +302,12 @@ Public Class UserFormTests
         Return Ui(Function() If(MainWindow.qgResults.RowIndex < 0, "", CStr(MainWindow.qgResults.Rows(MainWindow.qgResults.RowIndex).Cells(1).Value).Trim()))
     End Function
 
-    Private Shared Function ApiUser(id As String) As HrwfUserDto
+    Friend Shared Function ApiUser(id As String) As HrwfUserDto
         Return ApiRecords(Of HrwfUserDto)("/hrwfusers/1").FirstOrDefault(Function(u) u.UserId = id)
     End Function
 
     ''' <summary>Adds a user of the tests' own: in groups HRSTAFF and PAYROLL, queues HRQ, PAYQ and APPRQ.</summary>
-    Private Shared Sub CreateUser(id As String)
+    Friend Shared Sub CreateUser(id As String)
         Dim added As HrwfUserDto = Nothing
         Dim user As New HrwfUserForCreationDto With {.UserId = id, .Name = id, .MiscFlag02 = "E", .Email = "old@x.example", .MiscFlag07 = True}
         user.HrwfUserGroup.Add(New HrwfUserGroupForCreationDto With {.GroupId = "HRSTAFF", .QueueId = "HRQ", .SeqNo = "1", .MiscFlag01 = True})
@@ -318,7 +318,7 @@ Public Class UserFormTests
         Assert.True(New WebApiSyncCalls(Of HrwfUserDto)().AddSingleRecord("/hrwfusers/1", added, "", user))
     End Sub
 
-    Private Shared Sub DeleteUser(id As String)
+    Friend Shared Sub DeleteUser(id As String)
         If ApiUser(id) IsNot Nothing Then Call New WebApiSyncCalls(Of HrwfUserDto)().DeleteSingleRecord("/hrwfusers/1/" & id, "")
         ClickNode("NodeUsers")
     End Sub
