@@ -51,7 +51,6 @@ Public Class CloseYesTests
             Ui(Sub() ClickItem(routes.tsbSaveClose))
             StartUi(Sub() ClickItem(routes.tsbClose))
             Assert.StartsWith(UnsavedQuestion, AnswerMessageBox("Yes"))
-            Settle()
             Assert.Same(routes, OpenForm("frmGlobalRoute"))
             Assert.Empty(GlobalRouteTests.Routes(routes.qgBegRoutes))
         Finally
@@ -69,6 +68,6 @@ Public Class CloseYesTests
     Private Shared Sub CloseWithYes(form As Form, close As ToolStripItem)
         StartUi(Sub() ClickItem(close))
         Assert.StartsWith(UnsavedQuestion, AnswerMessageBox("Yes"))
-        WaitFor(Function() Ui(Function() Not form.Visible AndAlso MainWindow.Enabled AndAlso MainWindow.treeMain.Enabled AndAlso MainWindow.ProgMode = modMain.Program_Modes.Lookup))
+        Assert.True(Ui(Function() Not form.Visible AndAlso MainWindow.Enabled AndAlso MainWindow.treeMain.Enabled AndAlso MainWindow.ProgMode = modMain.Program_Modes.Lookup))
     End Sub
 End Class

@@ -83,27 +83,33 @@ Public Class ProgramFixture
         Loop
     End Sub
 
-    ''' <summary>Waits for the UI thread to finish what is queued before this call.</summary>
+    ''' <summary>
+    ''' Waits until the program is back in its message loop, done with the handler it was running
+    ''' (a message box's loop, or DoEvents inside a handler, also runs the tests' calls), or shows a
+    ''' modal window for the test to answer.
+    ''' </summary>
     Public Shared Sub Settle()
-        Ui(Sub() Application.DoEvents())
+        WaitFor(Function() Ui(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible) OrElse
+                                  New StackTrace().GetFrames().Count(Function(f) f.GetMethod()?.DeclaringType?.Assembly Is GetType(EntryPoint).Assembly) <= 1))
     End Sub
 
     Public Shared Function OpenForm(name As String) As Form
         Return Ui(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Name = name AndAlso f.Visible))
     End Function
 
-    ''' <summary>Waits for a message box, presses the button with the given text and returns the message.</summary>
+    ''' <summary>Waits for a message box, presses the button with the given text, waits for the program to go on and returns the message.</summary>
     Public Shared Function AnswerMessageBox(buttonText As String) As String
         Dim box As Form = Nothing
         WaitFor(Function()
                     box = Ui(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
                     Return box IsNot Nothing
                 End Function)
-        Return Ui(Function()
-                      Dim text As String = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
-                      box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = buttonText).PerformClick()
-                      Return text
-                  End Function)
+        AnswerMessageBox = Ui(Function()
+                                  Dim text As String = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+                                  box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = buttonText).PerformClick()
+                                  Return text
+                              End Function)
+        Settle()
     End Function
 
     ''' <summary>Clicks a toolbar button or menu item as the mouse does: its toolbar's ItemClicked, then its Click.</summary>
