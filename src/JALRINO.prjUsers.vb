@@ -298,8 +298,9 @@ Partial Friend Class frmUserData
 	#End Region
 	#Region " ================ Control Specific Event Handlers =============== "
 	Private Sub cboUser_SelectedValueChanged(sender As Object, e As EventArgs) Handles cboUser.SelectedValueChanged
-		' While an add is finishing, the value is set by code and must not mark the form dirty.
-		If Not _FinishingAdd Then
+		' While an add is finishing, or while the field is locked and its binding follows the
+		' record shown, the value is set by code and must not mark the form dirty.
+		If Not _FinishingAdd AndAlso cboUser.Editable Then
 			' Just to avoid the user pressing a navigation key while
 			' finishing the add operation.
 			_DirtyFields = True

@@ -34,6 +34,7 @@ Partial Friend Class frmGroupData
         ' Selection changes raised while the form is still loading are ignored until Load has
         ' finished.
         If _CompletedLoad = False Then Exit Sub
+        Dim picked As Object = cboPeers.SelectedValue
 
         ' The save prompt appears only in Change mode. Edits made in Inspect or Add mode never
         ' block a move to another record.
@@ -64,8 +65,10 @@ Partial Friend Class frmGroupData
                         Exit Sub
                     End If
                     ' Queued window messages are processed after the save, before the new
-                    ' selection is recorded.
+                    ' selection is recorded. The save reloaded the list under the combo, so the
+                    ' group picked is selected again.
                     Application.DoEvents()
+                    cboPeers.SelectedValue = picked
 
                 End If
             End If

@@ -43,7 +43,8 @@ Partial Friend Class frmGroupData
     ''' Edits to the header text boxes mark the form dirty. The grids keep their own flags.
     ''' </summary>
     Private Sub txtGroup_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGroup.TextChanged
-        _DirtyFields = True
+        ' A locked key only follows the record shown through its binding; that is no edit.
+        If txtGroup.Editable Then _DirtyFields = True
     End Sub
 
     Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged

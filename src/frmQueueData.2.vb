@@ -29,6 +29,7 @@ Partial Friend Class frmQueueData
 			Exit Sub
 		Else
 			If _CompletedLoad Then
+				Dim picked As Object = cboPeers.SelectedValue
 				'If changing to a different record by using the Peer combobox (not for navigation),
 				'check whether changes have been made. If so, ask whether to save them
 				If IsAnythingDirty() And _MyMode = 1 Then
@@ -50,6 +51,8 @@ Partial Friend Class frmQueueData
 								cboPeers.SelectedValue = _oldUserValue
 								Exit Sub
 							End If
+							' The save reloaded the list under the combo; the queue picked is shown again.
+							cboPeers.SelectedValue = picked
 						Case Else
 					End Select
 				End If

@@ -274,11 +274,13 @@ Partial Public Class frmRulesData
     End Sub
 
 
-    Private Sub cboPeers_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPeers.SelectionChangeCommitted
-        ' handleSelectionChange is cleared while the old index is restored, so that restore is not
-        ' handled as a user choice.
+    Private Sub cboPeers_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPeers.SelectedValueChanged
+        ' The value changes before the pick moves __bindingSource, so the rule being left and its
+        ' edits are still on the form here. handleSelectionChange is cleared while the old index
+        ' is restored, so that restore is not handled as a user choice.
         If handleSelectionChange AndAlso __mode = DATA_FORM_MODE.UpdateMode AndAlso __isDirty Then
             Try
+                Dim picked As String = cboPeers.Text
                 Dim msgResult As MsgBoxResult = MsgBox("You have unsaved changes on this screen. Do you want to save them?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Save Dialog")
                 ' No keeps the new selection without saving. Yes keeps it only if SaveData
                 ' succeeds. Cancel or a failed save falls through and restores the rule selected
@@ -287,6 +289,8 @@ Partial Public Class frmRulesData
                     __lastSelectedIdx = cboPeers.SelectedIndex
                     Return
                 ElseIf msgResult = MsgBoxResult.Yes AndAlso SaveData() Then
+                    ' The save reloaded the list under the combo; the rule picked is shown again.
+                    cboPeers.SelectedIndex = cboPeers.FindStringExact(picked)
                     __lastSelectedIdx = cboPeers.SelectedIndex
                     Return
 

@@ -95,6 +95,7 @@ Partial Friend Class frmUserData
 
         ' No prompt appears during the initial load, and none in any mode other than change.
         If _CompletedLoad Then
+            Dim picked As Object = cboPeers.SelectedValue
             If IsAnythingDirty() And _MyMode = DATA_FORM_MODE.CHANGE_MODE Then
                 Dim strMsg As String = "You have unsaved changes in this form. Do you want to save them before moving to another record?"
                 Dim intResult As DialogResult = MessageBox.Show(strMsg, "Save Dialog",
@@ -118,6 +119,8 @@ Partial Friend Class frmUserData
                             Exit Sub
                         Else
                             Application.DoEvents()
+                            ' The save reloaded the list under the combo; the user picked is shown again.
+                            cboPeers.SelectedValue = picked
                         End If
                     End If
                 End If

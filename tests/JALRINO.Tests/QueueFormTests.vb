@@ -237,7 +237,7 @@ Public Class QueueFormTests
     End Sub
 
     ''' <summary>Selects the queue (none for Add New), clicks the main window's item and gives the form it opens.</summary>
-    Private Shared Function Open(item As Func(Of ToolStripItem), id As String) As frmQueueData
+    Friend Shared Function Open(item As Func(Of ToolStripItem), id As String) As frmQueueData
         ClickNode("NodeQueues")
         If id IsNot Nothing Then SelectRecord(id)
         WaitFor(Function() Ui(Function() item().Enabled))
@@ -305,7 +305,7 @@ Public Class QueueFormTests
         Return message.Split({vbCrLf}, StringSplitOptions.None)(1)
     End Function
 
-    Private Shared Sub AddQueue(id As String, ParamArray users As String())
+    Friend Shared Sub AddQueue(id As String, ParamArray users As String())
         Dim added As HrwfQueueDto = Nothing
         Assert.True(New WebApiSyncCalls(Of HrwfQueueDto)().AddSingleRecord("/hrwfqueues/1", added, "", New HrwfQueueForCreationDto With {
             .QueueId = id, .Name = "Queue " & id, .NameAbbr = id, .MiscFlag01 = "N", .MiscFlag02 = "@", .MiscFlag03 = "Y", .MiscFlag04 = "N", .MiscFlag05 = "N",
@@ -313,11 +313,11 @@ Public Class QueueFormTests
                 .UserId = u, .MiscFlag01 = If(i = 0, "Y", "N"), .MiscFlag02 = "@", .MiscFlag03 = If(i = 0, "Y", "N"), .MiscFlag04 = "N"}).ToList()}))
     End Sub
 
-    Private Shared Function GetQueue(id As String) As HrwfQueueDto
+    Friend Shared Function GetQueue(id As String) As HrwfQueueDto
         Return ApiRecords(Of HrwfQueueDto)("/hrwfqueues/1").FirstOrDefault(Function(q) q.QueueId = id)
     End Function
 
-    Private Shared Sub DeleteQueue(id As String)
+    Friend Shared Sub DeleteQueue(id As String)
         Call New WebApiSyncCalls(Of HrwfQueueDto)().DeleteSingleRecord("/hrwfqueues/1/" & id, "")
         Ui(Sub() ClickItem(MainWindow.tsbGridRefresh))
     End Sub
