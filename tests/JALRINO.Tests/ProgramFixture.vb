@@ -158,6 +158,19 @@ Public Class ProgramFixture
            End Sub)
     End Sub
 
+    ''' <summary>Clicks a node of the tree, selects the record (none for Add New), clicks the main window's item and gives the data form it opens.</summary>
+    Public Shared Function OpenDataForm(node As String, item As Func(Of ToolStripItem), id As String, formName As String) As Form
+        ClickNode(node)
+        If id IsNot Nothing Then SelectRecord(id)
+        WaitFor(Function() Ui(Function() item().Enabled))
+        StartUi(Sub() ClickItem(item()))
+        WaitFor(Function()
+                    OpenDataForm = OpenForm(formName)
+                    Return OpenDataForm IsNot Nothing
+                End Function)
+        Settle()
+    End Function
+
     ''' <summary>Selects the main grid's row whose id (column 1) is the given one.</summary>
     Public Shared Sub SelectRecord(id As String)
         SelectRow(Ui(Function() MainWindow.qgResults.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value).Trim() = id).Index))

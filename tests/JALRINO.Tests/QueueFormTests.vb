@@ -238,17 +238,7 @@ Public Class QueueFormTests
 
     ''' <summary>Selects the queue (none for Add New), clicks the main window's item and gives the form it opens.</summary>
     Friend Shared Function Open(item As Func(Of ToolStripItem), id As String) As frmQueueData
-        ClickNode("NodeQueues")
-        If id IsNot Nothing Then SelectRecord(id)
-        WaitFor(Function() Ui(Function() item().Enabled))
-        StartUi(Sub() ClickItem(item()))
-        Dim form As Form = Nothing
-        WaitFor(Function()
-                    form = OpenForm("frmQueueData")
-                    Return form IsNot Nothing
-                End Function)
-        Settle()
-        Return CType(form, frmQueueData)
+        Return CType(OpenDataForm("NodeQueues", item, id, "frmQueueData"), frmQueueData)
     End Function
 
     ''' <summary>Closes the form with its Close item, answering the unsaved-changes prompt when one is given.</summary>

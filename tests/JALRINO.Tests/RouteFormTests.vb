@@ -131,17 +131,7 @@ Public Class RouteFormTests
 
     ''' <summary>Selects the route (none for Add New), clicks the main window's item and gives the form it opens.</summary>
     Private Shared Function Open(item As Func(Of ToolStripItem), id As String) As frmRouteData
-        ClickNode("NodeRoutes")
-        If id IsNot Nothing Then SelectRecord(id)
-        WaitFor(Function() Ui(Function() item().Enabled))
-        StartUi(Sub() ClickItem(item()))
-        Dim form As Form = Nothing
-        WaitFor(Function()
-                    form = OpenForm("frmRouteData")
-                    Return form IsNot Nothing
-                End Function)
-        Settle()
-        Return CType(form, frmRouteData)
+        Return CType(OpenDataForm("NodeRoutes", item, id, "frmRouteData"), frmRouteData)
     End Function
 
     ''' <summary>Closes the form with its Close item and checks the main window is back in Lookup.</summary>

@@ -101,18 +101,18 @@ Public Class UserFormTests
         Try
             Ui(Sub() Enter(form.txtNotifyAddress, Sub() form.txtNotifyAddress.Text = "first@x.example"))
             StartUi(Sub() ClickItem(form.tsbPrevious))
-            Assert.Equal("You have unsaved changes on this screen. Do you want to save them?", Answer("Cancel"))
+            Assert.Equal("You have unsaved changes on this screen. Do you want to save them?", AnswerMessageBox("Cancel"))
             Assert.Equal({"FOSTER", "first@x.example"}, Ui(Function() {CStr(form.cboPeers.SelectedValue), form.txtNotifyAddress.Text}))
 
             StartUi(Sub() ClickItem(form.tsbPrevious))
-            Answer("Yes")
+            AnswerMessageBox("Yes")
             WaitFor(Function() MainRowId() = "DAVIS")
             Assert.Equal("first@x.example", ApiUser("FOSTER").Email)
             Assert.Equal("dan.davis@lakeside.example", Ui(Function() form.txtNotifyAddress.Text))
 
             Ui(Sub() Enter(form.txtNotifyAddress, Sub() form.txtNotifyAddress.Text = "dropped@x.example"))
             StartUi(Sub() ClickItem(form.tsmNext))
-            Answer("No")
+            AnswerMessageBox("No")
             WaitFor(Function() MainRowId() = "FOSTER")
             Assert.Equal("dan.davis@lakeside.example", ApiUser("DAVIS").Email)
             Assert.Equal("first@x.example", Ui(Function() form.txtNotifyAddress.Text))
@@ -136,10 +136,10 @@ Public Class UserFormTests
             form = Open("FOSTER", MainWindow.tsbChange)
             Ui(Sub() Enter(form.txtNotifyAddress, Sub() form.txtNotifyAddress.Text = "dropped@x.example"))
             StartUi(Sub() ClickItem(form.tsmClose))
-            Assert.StartsWith("You have unsaved changes in this form.", Answer("Cancel"))
+            Assert.StartsWith("You have unsaved changes in this form.", AnswerMessageBox("Cancel"))
             Assert.True(Ui(Function() form.Visible))
             StartUi(Sub() ClickItem(form.tsbClose))
-            Answer("No")
+            AnswerMessageBox("No")
             WaitFor(Function() Not Ui(Function() form.Visible))
             Assert.Equal("kept@x.example", ApiUser("FOSTER").Email)
         Finally
@@ -209,7 +209,7 @@ Public Class UserFormTests
         Try
             Dim failure As Func(Of String) = Function()
                                                   StartUi(Sub() ClickItem(form.tsbSave))
-                                                  Dim message As String = Answer("OK")
+                                                  Dim message As String = AnswerMessageBox("OK")
                                                   Assert.StartsWith("Validation failed on one or more required fields." & vbNewLine, message)
                                                   Return message.Split({vbNewLine}, StringSplitOptions.None)(1)
                                               End Function
@@ -328,18 +328,11 @@ Public Class UserFormTests
         If Ui(Function() form.Visible) Then
             StartUi(Sub() ClickItem(form.tsbClose))
             WaitFor(Function() Not Ui(Function() form.Visible) OrElse MessageBoxOpen())
-            If MessageBoxOpen() Then Answer("No")
+            If MessageBoxOpen() Then AnswerMessageBox("No")
             WaitFor(Function() Not Ui(Function() form.Visible))
         End If
         Assert.Equal(Program_Modes.Lookup, Ui(Function() MainWindow.ProgMode))
     End Sub
-
-    ''' <summary>Answers the message box and waits until the code that showed it has gone on.</summary>
-    Private Shared Function Answer(buttonText As String) As String
-        Answer = AnswerMessageBox(buttonText)
-        WaitFor(Function() Not Ui(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm")))
-        Settle()
-    End Function
 
     Private Shared Function MessageBoxOpen() As Boolean
         Return Ui(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
