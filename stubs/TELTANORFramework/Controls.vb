@@ -187,10 +187,11 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>
         ''' The cell editor taking the focus is part of the grid, which raises no LostFocus for it as
         ''' the framework's grid does not (Mono's did, and a form ending the edit there disposed the
-        ''' editor being clicked).
+        ''' editor being clicked). The editor is the active control of the grid's nearest container, a
+        ''' split container's where the grid stands in one.
         ''' </summary>
         Protected Overrides Sub OnLostFocus(e As EventArgs)
-            Dim container As ContainerControl = TryCast(FindForm(), ContainerControl)
+            Dim container As ContainerControl = TryCast(GetContainerControl(), ContainerControl)
             If EditingControl IsNot Nothing AndAlso container IsNot Nothing AndAlso container.ActiveControl Is EditingControl Then Return
             MyBase.OnLostFocus(e)
         End Sub
@@ -298,9 +299,19 @@ Namespace TELTANORSystem.GUI.Controls
             Finally
                 _Clicking = False
             End Try
+            ' A click on a row header makes that row current, at its first visible cell, as on .NET (Mono's grid only selects it).
+            Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+            If hit.Type = DataGridViewHitTestType.RowHeader AndAlso hit.RowIndex >= 0 AndAlso hit.RowIndex <> RowIndex Then
+                CurrentCell = Me(Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Index, hit.RowIndex)
+                Rows(hit.RowIndex).Selected = True
+            End If
             Dim column As Integer = _AddOnColumn
             _AddOnColumn = -1
-            If column >= 0 Then AddRowAndEdit(column)
+            If column < 0 Then Return
+            AddRowAndEdit(column)
+            ' The click opens a drop-down cell's list, as a click that begins an edit of another row's does.
+            Dim box As ComboBox = TryCast(EditingControl, ComboBox)
+            If box IsNot Nothing Then box.DroppedDown = True
         End Sub
 
         Private Sub AddRowAndEdit(column As Integer)

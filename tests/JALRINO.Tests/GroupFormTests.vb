@@ -82,6 +82,41 @@ Public Class GroupFormTests
     End Sub
 
     <Fact>
+    Public Sub ClicksOnTheNewRowsDropDownOpenItsListAndTheUserPickedIsSaved()
+        AddGroup("GCLICK", {"ADAMS", "BAKER"}, {})
+        Dim f As frmGroupData = Open(Function() MainWindow.tsbChange, "GCLICK")
+        Dim arrow As Func(Of Point) = Function()
+                                          Dim cell As Rectangle = f.qgUserGroup.GetCellDisplayRectangle(0, f.qgUserGroup.NewRowIndex, False)
+                                          Return New Point(cell.Right - 8, cell.Top + cell.Height \ 2)
+                                      End Function
+        Dim dropped As Func(Of Boolean) = Function() Ui(Function() TypeOf f.qgUserGroup.EditingControl Is ComboBox AndAlso CType(f.qgUserGroup.EditingControl, ComboBox).DroppedDown)
+        MouseClick(f.qgUserGroup, arrow)
+        MouseClick(f.qgUserGroup, arrow)
+        WaitFor(dropped)
+        ' Closed with Escape and edited again with F2, the row's list opens on a click on its arrow, in the editor the click takes the focus to.
+        Xdo("key", "Escape")
+        WaitFor(Function() Not dropped())
+        Xdo("key", "F2")
+        Dim editor As Control = Nothing
+        WaitFor(Function()
+                    editor = Ui(Function() f.qgUserGroup.EditingControl)
+                    Return editor IsNot Nothing
+                End Function)
+        MouseClick(editor, Function() New Point(editor.Width - 8, editor.Height \ 2))
+        WaitFor(dropped)
+        Ui(Sub()
+               Dim box As ComboBox = CType(f.qgUserGroup.EditingControl, ComboBox)
+               box.DroppedDown = False
+               box.SelectedValue = "CLARK"
+               GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {EventArgs.Empty})
+           End Sub)
+        Settle()
+        Ui(Sub() ClickItem(f.tsbSave))
+        Assert.Equal({"ADAMS", "BAKER", "CLARK"}, Group("GCLICK").HrwfUserGroup.Select(Function(u) u.UserId))
+        CloseForm(f)
+    End Sub
+
+    <Fact>
     Public Sub ChangesAreAskedForOnMovingAndClosing()
         AddGroup("GASK", {"ADAMS"}, {})
         Dim f As frmGroupData = Open(Function() MainWindow.tsbChange, "GASK")

@@ -170,14 +170,6 @@ Public Class MainWindowTests
         Assert.True(_Child.WaitForExit(20000))
     End Sub
 
-    Private Shared Function Xdo(ParamArray args() As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim text As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return text
-        End Using
-    End Function
-
     Private Shared Function NodeIds() As String()
         Return Ui(Function() MainWindow.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
     End Function

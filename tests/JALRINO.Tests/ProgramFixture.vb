@@ -137,6 +137,22 @@ Public Class ProgramFixture
            End Sub)
     End Sub
 
+    Public Shared Function Xdo(ParamArray args() As String) As String
+        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim text As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text
+        End Using
+    End Function
+
+    ''' <summary>Clicks a point of a control with the mouse, on the display, and waits for the program to go on.</summary>
+    Public Shared Sub MouseClick(control As Control, point As Func(Of Point))
+        Dim screen As Point = Ui(Function() control.PointToScreen(point()))
+        Xdo("mousemove", screen.X.ToString(), screen.Y.ToString(), "click", "1")
+        Thread.Sleep(500)
+        Settle()
+    End Sub
+
     ''' <summary>A master file's records as the API stand-in holds them.</summary>
     Public Shared Function ApiRecords(Of T)(path As String) As List(Of T)
         Dim list As List(Of T) = Nothing

@@ -84,6 +84,25 @@ Public Class RouteFormTests
     End Sub
 
     <Fact>
+    Public Sub ARowHeaderClickMakesTheRowTheOneRemoveRowRemoves()
+        AddRoute("RTA5", "NHRREV", "NAPPR")
+        Try
+            Dim form As frmRouteData = Open(Function() MainWindow.tsbChange, "RTA5")
+            MouseClick(form.qgRoutes, Function()
+                                          Dim header As Rectangle = form.qgRoutes.GetCellDisplayRectangle(-1, 1, False)
+                                          Return New Point(header.Left + header.Width \ 2, header.Top + header.Height \ 2)
+                                      End Function)
+            Ui(Sub() ClickItem(form.tsbDelete))
+            Assert.Equal({"NHRREV|"}, Path(form))
+            Save(form, "Update Successful")
+            Assert.Equal("Route RTA5|NHRREV  1", Described(GetRoute("RTA5")))
+            CloseForm(form)
+        Finally
+            DeleteRoute("RTA5")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AddNewPostsTheRouteWithItsPathInTheOrderShownAndAddFromStartsFromTheSelectedRoute()
         Try
             Dim form As frmRouteData = Open(Function() MainWindow.tsbAddNew, Nothing)
