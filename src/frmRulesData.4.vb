@@ -371,6 +371,8 @@ Partial Class frmRulesData
 
     ' Commits the cell being edited so GetVariablesFor* read the value just typed.
     Me.qgRules.EndEdit()
+    ' Lets the focused control push its value into its binding; EndEdit below does not do that on every runtime.
+    ValidateChildren()
 
     ' ValidateData checks only the id, and only in add mode.
     If Not ValidateData() Then Exit Function

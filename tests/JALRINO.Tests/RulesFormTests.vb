@@ -85,6 +85,20 @@ Public Class RulesFormTests
     End Sub
 
     <Fact>
+    Public Sub ANameTypedAndSavedAtOnceReachesTheApi()
+        CreateRule("RT7S", "SALARY/GT/1")
+        Dim f As frmRulesData = Open(MainWindow.tsbChange, "RT7S")
+        Ui(Sub()
+               f.txtName.Focus()
+               f.txtName.Text = "Typed and saved"
+               ClickItem(f.tsbSave)
+               Assert.Equal("Update Successful", Status(f))
+           End Sub)
+        Assert.Equal("Typed and saved", Rule("RT7S").Name)
+        CloseForm(f)
+    End Sub
+
+    <Fact>
     Public Sub AddNewPostsTheRuleWithItsLinesAndMasks()
         Dim f As frmRulesData = Open(MainWindow.tsbAddNew)
         Ui(Sub()
@@ -114,7 +128,6 @@ Public Class RulesFormTests
                Assert.Equal({"1,001001,SALARY,GT,50000,"}, Lines(f))
                Assert.Equal("01-????-1100-???", f.cboAccount1.Text)
                f.txtId.Text = "RT7F"
-               f.ValidateChildren()
                ClickItem(f.tsbSaveClose)
            End Sub)
         Gone(f)
