@@ -1608,6 +1608,11 @@ Friend Class frmRouteData
                 Dim reply As DialogResult = MessageBox.Show("You have unsaved changes in this form. Do you want to save them before moving to " _
                                                             & "another record?", "Save Dialog", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If reply = DialogResult.No Then
+                ElseIf reply = DialogResult.Cancel Then
+                    ' The selector goes back to the route being edited, which keeps its edits.
+                    _HandleSelection = False
+                    Me.cboPeers.SelectedValue = _oldRouteValue
+                    Return
                 ElseIf reply = DialogResult.Yes AndAlso ValidateFields() Then
                     If Not SaveData() Then
                         ' Something went wrong with save from the navigation menu.

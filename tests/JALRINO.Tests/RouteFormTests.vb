@@ -57,11 +57,19 @@ Public Class RouteFormTests
     End Sub
 
     <Fact>
-    Public Sub PickingAnotherRouteOrClosingAsksAndYesSavesTheRouteLeft()
+    Public Sub PickingAnotherRouteOrClosingAsksCancelKeepsTheEditsAndYesSavesTheRouteLeft()
         AddRoute("RTA3", "NPAY")
         AddRoute("RTA4", "NPAY", "NAPPR")
         Try
             Dim form As frmRouteData = Open(Function() MainWindow.tsbChange, "RTA3")
+            Ui(Sub() form.txtName.Text = "Kept On Cancel")
+            StartUi(Sub() form.cboPeers.SelectedValue = "RTA4")
+            Assert.Equal(Unsaved, AnswerMessageBox("Cancel"))
+            Assert.Equal("RTA3|Kept On Cancel|RTA3|", Fields(form))
+            Save(form, "Update Successful")
+            Assert.Equal("Kept On Cancel|NPAY  1", Described(GetRoute("RTA3")))
+            Assert.Equal("Route RTA4|NPAY  1|NAPPR  2", Described(GetRoute("RTA4")))
+
             Ui(Sub() form.txtName.Text = "Saved On Leaving")
             StartUi(Sub() form.cboPeers.SelectedValue = "RTA4")
             Assert.Equal(Unsaved, AnswerMessageBox("Yes"))
