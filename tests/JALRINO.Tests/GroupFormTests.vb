@@ -104,12 +104,8 @@ Public Class GroupFormTests
                 End Function)
         MouseClick(editor, Function() New Point(editor.Width - 8, editor.Height \ 2))
         WaitFor(dropped)
-        Ui(Sub()
-               Dim box As ComboBox = CType(f.qgUserGroup.EditingControl, ComboBox)
-               box.DroppedDown = False
-               box.SelectedValue = "CLARK"
-               GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {EventArgs.Empty})
-           End Sub)
+        Ui(Sub() CType(editor, ComboBox).DroppedDown = False)
+        PickInCell(f.qgUserGroup, 0, Ui(Function() f.qgUserGroup.CurrentCell.RowIndex), "CLARK")
         Settle()
         Ui(Sub() ClickItem(f.tsbSave))
         Assert.Equal({"ADAMS", "BAKER", "CLARK"}, Group("GCLICK").HrwfUserGroup.Select(Function(u) u.UserId))
