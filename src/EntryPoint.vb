@@ -294,8 +294,8 @@ Module EntryPoint
 
     Private Sub _XDSCallBack_DoneGettingMF(ByVal sender As Object) Handles _XDSCallBack.DoneGettingMF
         Dim tmpDict As New Dictionary(Of String, Object)
-        ' Any error here jumps past the line that sets _InfoReturned, so the masterfile wait loop
-        ' in main keeps spinning.
+        ' Any error here jumps to End_Sub, where it is logged and _InfoReturned is still set, so
+        ' the masterfile wait loop in main ends.
         On Error GoTo End_Sub
         tmpDict.Clear()
         ' DISTRICT1 holds every district record. ReturnGLDSYSDistrictMF reads from this list.
@@ -311,8 +311,9 @@ Module EntryPoint
         TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SetupMF("GLDSYS.DISTRICT", "DISTRICT2", tmpDict, "No", "No", "Yes", "YrNo")
         _DistrictDictionary = TELTANORSystem.TELTANORNetBase.QSSXDSProxy.ReturnMFAsObjectDictionary(tmpDict, New TELTANORSystem.Databases.GLDSYS.DISTRICT, _MySocketProxy.ServerDataType)
 
-        _InfoReturned = True
 End_Sub:
+        If Err.Number <> 0 Then TELTANORExceptionManager.LogException(Err.GetException())
+        _InfoReturned = True
     End Sub
 
     Private Sub _XDSCallBack_DoneGettingSettings(ByVal sender As Object, ByVal settingsEntry() As TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SettingsEntryNET) Handles _XDSCallBack.DoneGettingSettings
