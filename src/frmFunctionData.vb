@@ -233,6 +233,10 @@ Public Class frmFunctionData
             ' The full list is fetched on every validation, so duplicates are checked against
             ' the server's current data, not the list the form was opened with.
             api.GetListOfRecords($"/hrwffunctions/{GetLogonDistrict()}", functions, errorMsg)
+            If functions Is Nothing Then
+                DisplayStatus(If(String.IsNullOrWhiteSpace(errorMsg), "Error reading function list", errorMsg))
+                Return False
+            End If
             If String.IsNullOrWhiteSpace(txtId.Text) Then
                 DisplayStatus("Id is required")
                 txtId.Focus()
@@ -268,6 +272,7 @@ Public Class frmFunctionData
             End If
             isValid = True
         Catch ex As Exception
+            DisplayStatus(ex.Message)
         End Try
         Return isValid
     End Function
@@ -275,7 +280,7 @@ Public Class frmFunctionData
     Private Function SaveData() As Boolean
         Dim isSuccessful = False
         ' Changes raised while saving are not counted as edits. The click handlers then set
-        ' __ignoreDataChanges to Not __isDirty, so edit tracking resumes after a failed save.
+        ' __ignoreDataChanges to False, so edit tracking resumes after the save.
         __ignoreDataChanges = True
         ' Validating the controls commits the value still held in the focused control;
         ' EndEdit below does not do that on every runtime.
@@ -518,7 +523,7 @@ Public Class frmFunctionData
         tsbSaveClose.Enabled = False
 
         SaveData()
-        __ignoreDataChanges = Not __isDirty
+        __ignoreDataChanges = False
 
         tsbSave.Enabled = True
         tsmSave.Enabled = True
@@ -528,7 +533,7 @@ Public Class frmFunctionData
 
     Private Sub tsbSaveClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbSaveClose.Click, tsmSaveClose.Click
         SaveData()
-        __ignoreDataChanges = Not __isDirty
+        __ignoreDataChanges = False
         ' The form closes only when the save left no unsaved changes; a failed save keeps it
         ' open with its message.
         If Not __isDirty Then _
