@@ -612,12 +612,13 @@ Partial Friend Class frmGroupData
 #Region "Show Form"
 
     ''' <summary>
-    ''' Builds and shows a new instance instead of using Me. Any failure during setup is swallowed
-    ''' and no form appears.
+    ''' Builds and shows a new instance instead of using Me. Any failure during setup is reported
+    ''' to the user, no form appears and the main window is released.
     ''' </summary>
     Public Sub ShowForm(ByVal bindingSource As System.Windows.Forms.BindingSource)
+        Dim groupForm As frmGroupData = Nothing
         Try
-            Dim groupForm As New frmGroupData()
+            groupForm = New frmGroupData()
             groupForm.SetFormMode()
             groupForm.__bindingSource = bindingSource
             groupForm.BuildDatatables()
@@ -625,7 +626,14 @@ Partial Friend Class frmGroupData
             groupForm.BindData()
             groupForm.Show()
         Catch ex As Exception
-
+            MsgBox("Unable to open the group form." & vbCrLf & ex.Message,
+                   MsgBoxStyle.Exclamation, TELTANORGlobal.ApplicationFriendlyName)
+            ' The form that failed lets go of the main window's records and is released.
+            If groupForm IsNot Nothing Then
+                groupForm.__bindingSource = Nothing
+                groupForm.Dispose()
+            End If
+            _mainForm.DataFormClosed("Group", False)
         End Try
     End Sub
 
