@@ -183,7 +183,7 @@ Partial Public Class frmMain
     Private Function FormatFieldValue(val As String, len As Integer, asValue As Boolean) As String
         If asValue Then
             ' When asValue is False the result is a single space whatever len is.
-            FormatFieldValue = Strings.Right("00000000" & Format("{0:F0}", val), len)
+            FormatFieldValue = Strings.Right("00000000" & String.Format("{0:F0}", val), len)
         Else
             FormatFieldValue = " "
         End If
@@ -201,7 +201,8 @@ Partial Public Class frmMain
         Try
             If IsNothing(qgResults.CurrentRow) = False Then
                 _SelectionID = qgResults.CurrentRow.Cells(1).Value.ToString
-
+            Else
+                _SelectionID = ""
             End If
         Catch
             _SelectionID = ""
@@ -424,14 +425,14 @@ Partial Public Class frmMain
 
         Dim pTmp As Point
         pTmp = New Point
-        pTmp.X = CInt(QSSXDSProxy.SettingValue("GENERAL", "frmMain-TOP".ToUpper, CStr(0)))
-        If Me.Height - pTmp.X < 0 Then
-            pTmp.X = 0
+        pTmp.Y = CInt(QSSXDSProxy.SettingValue("GENERAL", "frmMain-TOP".ToUpper, CStr(0)))
+        If Me.Height - pTmp.Y < 0 Then
+            pTmp.Y = 0
         End If
 
-        pTmp.Y = CInt(QSSXDSProxy.SettingValue("GENERAL", "frmMain-LEFT".ToUpper, CStr(0)))
-        If Me.Width - pTmp.Y < 0 Then
-            pTmp.Y = 0
+        pTmp.X = CInt(QSSXDSProxy.SettingValue("GENERAL", "frmMain-LEFT".ToUpper, CStr(0)))
+        If Me.Width - pTmp.X < 0 Then
+            pTmp.X = 0
         End If
 
         Me.Location = pTmp

@@ -51,8 +51,8 @@ Partial Public Class frmMain
         ' toolbar refresh.
         If _RemoteNav Then Exit Sub
         Try
-            ' Column 1 holds the record ID, the same column SetSelectedRecord matches on. If there
-            ' is no current row or the cell is empty, _SelectionID keeps its previous value.
+            ' Column 1 holds the record ID, the same column SetSelectedRecord matches on. With no
+            ' current row or an empty cell, CheckSelection below clears _SelectionID.
             _SelectionID = qgResults.CurrentRow.Cells(1).Value.ToString()
         Catch
         End Try
