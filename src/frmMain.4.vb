@@ -498,8 +498,8 @@ Partial Public Class frmMain
                     End Try
 
                 ' Only this category guards the web call itself. An exception leaves flag False
-                ' and listOfRecords6 Nothing, so the status shows whatever message text was set
-                ' before the failure, possibly empty.
+                ' and listOfRecords6 Nothing, and the exception's message is shown in the
+                ' status.
                 Case "NodeAssociations"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
@@ -512,6 +512,7 @@ Partial Public Class frmMain
 
                     Catch exception22 As Exception
                         Dim exception1 As Exception = exception22
+                        str8 = exception22.Message
 
                     End Try
                     ' When the call failed, Nothing is bound here, which leaves the grid without
