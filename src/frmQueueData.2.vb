@@ -48,6 +48,7 @@ Partial Friend Class frmQueueData
 						Case DialogResult.Yes
 							If Not SaveData() Then
 								'Save failed, so restore to previous value
+								_HandleSelection = False
 								cboPeers.SelectedValue = _oldUserValue
 								Exit Sub
 							End If
