@@ -56,9 +56,10 @@ Partial Friend Class frmQueueData
         ' The order of these calls matters. BuildDatatables fills the lookup tables that
         ' SetGridForMod hands to the grid's combo columns. SetGridForMod creates those columns
         ' before BindData fills and attaches _dtUsersGrid.
+        Dim newForm As frmQueueData = Nothing
         Try
 
-            Dim newForm As New frmQueueData
+            newForm = New frmQueueData
 
             _isloading = True
 
@@ -76,6 +77,13 @@ Partial Friend Class frmQueueData
             'display
             newForm.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            ' The form that failed lets go of the main window's records and is released.
+            If newForm IsNot Nothing Then
+                newForm.__bindingSource = Nothing
+                newForm.Dispose()
+            End If
+            _mainForm.DataFormClosed("Queue", False)
         End Try
 
 
@@ -148,7 +156,7 @@ Partial Friend Class frmQueueData
 
                 For Each usr As HrwfQueueUserForCreationDto In queueDto.HrwfQueueUser
                     row = _dtUsersGrid.NewRow()
-                    row("UserID") = usr.UserId
+                    row("UserID") = usr.UserId.TrimEnd
                     row("QueueOwner") = usr.MiscFlag01
                     row("Notification") = usr.MiscFlag02
                     row("Approval") = usr.MiscFlag03
@@ -205,6 +213,7 @@ Partial Friend Class frmQueueData
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
         _DirtyFields = False _
@@ -402,7 +411,7 @@ Partial Friend Class frmQueueData
         'sort the users table by Description
         _dtUsers.DefaultView.Sort = "Description asc"
         'make copy for Combobox
-        _dtUsers2 = _dtUsers.Copy
+        _dtUsers2 = _dtUsers.DefaultView.ToTable()
         Return True
     End Function
 
@@ -429,7 +438,7 @@ Partial Friend Class frmQueueData
         MyCultureEN = New CultureInfo("en-US", False)
         usDTFI = MyCultureEN.DateTimeFormat
         tslDate.Text = Now.ToShortDateString ' Get the date and time.
-        tslTime.Text = Date.Now.ToLongTimeString.ToString(usDTFI)
+        tslTime.Text = Date.Now.ToString("T", usDTFI)
         'refresh user info
         Dim fullyear As String
 
