@@ -101,8 +101,9 @@ Partial Public Class frmRulesData
     ''' </summary>
     Public Shared Sub ShowForm(bindingSource As BindingSource)
 
+        Dim frm As frmRulesData = Nothing
         Try
-            Dim frm As New frmRulesData
+            frm = New frmRulesData
             frm.SetFormMode()
             frm.LoadDropDowns()
             frm.FormatGrid()
@@ -112,7 +113,13 @@ Partial Public Class frmRulesData
             frm.Show()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Rules", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The form that failed lets go of the main window's records and is released.
+            If frm IsNot Nothing Then
+                frm.__bindingSource = Nothing
+                frm.Dispose()
+            End If
+            EntryPoint._mainForm.DataFormClosed("Rules", False)
         End Try
         'setup the form mode for add
 
@@ -165,20 +172,27 @@ Partial Public Class frmRulesData
     Private Sub InitAccountMasks()
         'turn off account popups for all controls
         Try
+            Dim setupError As Exception = Nothing
             ' OfType only sees direct children of tpAccounts. An account control placed inside a
             ' panel or group box on that tab would be skipped. ToList takes a snapshot before the
             ' loop runs.
             tpAccounts.Controls.OfType(Of TELTANORAccountClass).ToList.ForEach(Sub(ac)
-                                                                              SetupAcct(ac,
-                                                                                        GlobalAPICalls.GetLogonDistrict,
-                                                                                        TELTANORClass.UserYear,
-                                                                                        ac Is cboAccount1)
+                                                                              Try
+                                                                                  SetupAcct(ac,
+                                                                                            GlobalAPICalls.GetLogonDistrict,
+                                                                                            TELTANORClass.UserYear,
+                                                                                            ac Is cboAccount1)
+                                                                              Catch acEx As Exception
+                                                                                  setupError = acEx
+                                                                              End Try
                                                                               ac.AllowPseudo = False
                                                                               ac.AllowDropList = False
                                                                               ac.AllowDropList = False
                                                                               ' Each mask starts out blank after setup.
                                                                               ac.ClipText = String.Empty
                                                                           End Sub)
+            ' A setup that fails for one box fails for the others alike, so it is reported once.
+            If setupError IsNot Nothing Then MessageBox.Show(setupError.Message, "Account Setup", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Catch ex As Exception
 
