@@ -373,6 +373,7 @@ Partial Public Class frmRulesData
             ' Set the auto complete feature for combos
             cbo.AutoCompleteMode = AutoCompleteMode.SuggestAppend
             cbo.AutoCompleteSource = AutoCompleteSource.ListItems
+            RemoveHandler cbo.SelectionChangeCommitted, AddressOf HandleVariableOrOperatorChanged
             AddHandler cbo.SelectionChangeCommitted, AddressOf HandleVariableOrOperatorChanged
         ElseIf e.Control.GetType = GetType(DataGridViewTextBoxEditingControl) Then
             Dim txt As DataGridViewTextBoxEditingControl = TryCast(e.Control, DataGridViewTextBoxEditingControl)
