@@ -245,6 +245,7 @@ Public Class HRWFSecurity
 
     Protected Friend Sub ProcessSecurityData(ByVal sender As Object, ByRef MH As TELTANORNetBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORNetBase.TELTANORSocketProxy.ServerRequestStatus)
         RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSecurityData
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         _IsGettingSecurity = False
         _IsProcessing = True
 
@@ -458,6 +459,7 @@ Public Class NameDescResolver
         '       Return Value    :       none
         '-----------------------------------------------------------------------------------------------------
         RemoveHandler EntryPoint._SCBSecondary.NotifyReceiveComplete, AddressOf ProcessData
+        RemoveHandler EntryPoint._SCBSecondary.NotifyServerTimeout, AddressOf HandleTimeout
         _IsResolving = False
         _IsProcessing = True
 
@@ -476,7 +478,7 @@ Public Class NameDescResolver
                     ' reply.
                     Application.DoEvents()
                     Name = Trim(Mid(Rec(I), 3, _IDLength))
-                    Desc = Trim(Mid(Rec(I), _IDLength + 2, 30))
+                    Desc = Trim(Mid(Rec(I), _IDLength + 3, 30))
                     ' Hashtable.Add throws on a duplicate name, and the Catch skips it, so the
                     ' first description for a name is kept. Entries from earlier replies stay
                     ' until Reset.
