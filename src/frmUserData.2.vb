@@ -178,8 +178,9 @@ Partial Friend Class frmUserData
     ''' tables are built and bound.
     ''' </summary>
     Public Sub ShowForm(ByVal bindingSource As BindingSource)
+        Dim newForm As frmUserData = Nothing
         Try
-            Dim newForm As New frmUserData
+            newForm = New frmUserData
 
             ' Runs again from Shown, so the final state comes from that later call.
             newForm.SetFormMode()
@@ -190,7 +191,13 @@ Partial Friend Class frmUserData
 
             newForm.Show()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            ' The form that failed lets go of the main window's records and is released.
+            If newForm IsNot Nothing Then
+                newForm.__bindingSource = Nothing
+                newForm.Dispose()
+            End If
+            _mainForm.DataFormClosed("User", False)
         End Try
     End Sub
 
