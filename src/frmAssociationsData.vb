@@ -232,7 +232,7 @@ Partial Public Class frmAssociationsData
         _dtUsers = _dtQueues.Copy
 
         ' Any exception here, such as a list call that leaves records as Nothing, propagates out
-        ' to ShowForm. ShowForm swallows it, so the form is never shown.
+        ' to ShowForm. ShowForm reports it, and the form is never shown.
         GetQueues()
         GetUsers()
         GetRoutes()
@@ -591,8 +591,9 @@ Partial Public Class frmAssociationsData
     End Sub
 
     Public Shared Sub ShowForm(bindingSource As BindingSource, functionId As String, associationType As String)
+        Dim dataForm As frmAssociationsData = Nothing
         Try
-            Dim dataForm As New frmAssociationsData()
+            dataForm = New frmAssociationsData()
 
             ' SetFormMode runs before __bindingSource is set and before any data loads. It only
             ' depends on __ssManager, which the constructor created.
@@ -610,6 +611,13 @@ Partial Public Class frmAssociationsData
             dataForm.BindData()
             dataForm.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            ' The form that failed lets go of the main window's records and is released.
+            If dataForm IsNot Nothing Then
+                dataForm.__bindingSource = Nothing
+                dataForm.Dispose()
+            End If
+            EntryPoint._mainForm.DataFormClosed("Associations", False)
         End Try
     End Sub
 

@@ -43,16 +43,24 @@ Public Class frmFunctionData
 
 
     Public Shared Sub ShowForm(bindingSource As BindingSource)
-        ' Any exception is swallowed; a failure before Show leaves the form unshown with no
-        ' message.
+        ' A failure before Show leaves the form unshown; it is reported and the main window is
+        ' released.
+        Dim frm As frmFunctionData = Nothing
         Try
-            Dim frm As New frmFunctionData()
+            frm = New frmFunctionData()
             ' SetFormMode must run before BindData, which picks its bindings from __mode.
             frm.SetFormMode()
             frm.__bindingSource = bindingSource
             frm.BindData()
             frm.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            ' The form that failed lets go of the main window's records and is released.
+            If frm IsNot Nothing Then
+                frm.__bindingSource = Nothing
+                frm.Dispose()
+            End If
+            _mainForm.DataFormClosed("Functions", False)
         End Try
     End Sub
 

@@ -1262,8 +1262,9 @@ Friend Class frmRouteData
         Me.tsbMoveDown.Image = TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap
     End Sub
     Public Sub ShowForm(ByVal bindingSource As BindingSource)
+        Dim frmNewForm As frmRouteData = Nothing
         Try
-            Dim frmNewForm As New frmRouteData
+            frmNewForm = New frmRouteData
 
             ' The mode must be set before BindData, which branches on _MyMode to pick the edit or
             ' creation DTO.
@@ -1284,7 +1285,13 @@ Friend Class frmRouteData
 
             frmNewForm.Show()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            ' The form that failed lets go of the main window's records and is released.
+            If frmNewForm IsNot Nothing Then
+                frmNewForm.__bindingSource = Nothing
+                frmNewForm.Dispose()
+            End If
+            EntryPoint._mainForm.DataFormClosed("Route", False)
         End Try
 
     End Sub
