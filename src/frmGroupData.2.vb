@@ -61,6 +61,7 @@ Partial Friend Class frmGroupData
                 If ValidateFields() Then
                     ' save changes
                     If Not SaveData() Then
+                        _HandleSelection = False
                         cboPeers.SelectedValue = _oldGroupValue
                         Exit Sub
                     End If

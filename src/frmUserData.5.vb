@@ -115,6 +115,7 @@ Partial Friend Class frmUserData
                 ElseIf intResult = DialogResult.Yes Then
                     If ValidateFields() Then
                         If Not SaveData() Then
+                            _HandleSelection = False
                             cboPeers.SelectedValue = _oldUserValue
                             Exit Sub
                         Else
