@@ -202,7 +202,7 @@ Partial Friend Class frmQueueData
 
                 For Each usr As HrwfQueueUserDto In queueDto2.HrwfQueueUser
                     row = _dtUsersGrid.NewRow()
-                    row("UserID") = usr.UserId
+                    row("UserID") = usr.UserId.TrimEnd
                     row("QueueOwner") = usr.MiscFlag01
                     row("Notification") = usr.MiscFlag02
                     row("Approval") = usr.MiscFlag03

@@ -227,7 +227,7 @@ Partial Friend Class frmQueueData
         For Each qm As HrwfQueueUserDto In recOriginal.HrwfQueueUser
 
             xRow = _dtUsersGrid.NewRow()
-            xRow("UserID") = qm.UserId
+            xRow("UserID") = qm.UserId.TrimEnd
             xRow("QueueOwner") = qm.MiscFlag01
             xRow("Notification") = qm.MiscFlag02
             xRow("Approval") = qm.MiscFlag03
