@@ -863,7 +863,7 @@ Partial Friend Class frmGlobalRoute
         Dim objDateFormat As System.Globalization.DateTimeFormatInfo = objInfo.DateTimeFormat
 
         tslDate.Text = Now().ToShortDateString
-        tslTime.Text = Date.Now.ToLongTimeString.ToString(objDateFormat)
+        tslTime.Text = Date.Now.ToString("T", objDateFormat)
 
         'place the date/time and district information in the toolstriplabel
         gstrDistrictInfo = "Yr: " & getFullYear(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear) & " Dist: " & modMain.gstrActiveDiNo & " Site: " & ProcessSiteNumber(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserSite)

@@ -654,7 +654,7 @@ Partial Friend Class frmGroupData
         Dim dtFormat As System.Globalization.DateTimeFormatInfo = New System.Globalization.CultureInfo("en-US", False).DateTimeFormat
 
         tslDate.Text = Now.ToShortDateString()
-        tslTime.Text = DateTime.Now.ToLongTimeString().ToString(dtFormat)
+        tslTime.Text = DateTime.Now.ToString("T", dtFormat)
 
         strInfo = "Yr: " & getFullYear(UserYear) & " Dist: " & gstrActiveDiNo & " Site: " & ProcessSiteNumber(UserSite)
         tslInfo.Text = strInfo

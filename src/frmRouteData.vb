@@ -1369,7 +1369,7 @@ Friend Class frmRouteData
         Dim dtfi As System.Globalization.DateTimeFormatInfo = clsUS.DateTimeFormat
         Dim strYearDistSite As String
         Me.tslDate.Text = Now.ToShortDateString
-        Me.tslTime.Text = System.DateTime.Now.ToLongTimeString.ToString(dtfi)
+        Me.tslTime.Text = System.DateTime.Now.ToString("T", dtfi)
         strYearDistSite = "Yr: " & getFullYear(TELTANORClass.UserYear) & " Dist: " & gstrActiveDiNo & " Site: " & ProcessSiteNumber(TELTANORClass.UserSite)
         Me.tslInfo.Text = strYearDistSite
     End Sub

@@ -388,7 +388,7 @@ Partial Friend Class frmUserData
   Private Sub UpdateDateTimeInfo()
     Dim info As DateTimeFormatInfo = (New CultureInfo("en-US", False)).DateTimeFormat
     tslDate.Text = Now.ToShortDateString()
-    tslTime.Text = DateTime.Now.ToLongTimeString().ToString(info)
+    tslTime.Text = DateTime.Now.ToString("T", info)
 
     ' The status strip shows the session's year, district and site as formatted by the shared
     ' helpers.
