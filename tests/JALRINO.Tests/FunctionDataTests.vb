@@ -35,7 +35,15 @@ Public Class FunctionDataTests
             Dim record As HrwfFunctionDto = Stored("FNCHG")
             Assert.Equal({"After", "000003"}, {record.Name, record.FunctionType})
             Assert.Equal("HRCLERK", Ui(Function() CStr(MainWindow.qgResults.CurrentRow.Cells(18).Value)))
-            CloseForm(form)
+            Ui(Sub()
+                   form.txtName.Text = "Edited after the save"
+                   form.ValidateChildren()
+               End Sub)
+            StartUi(Sub() ClickItem(form.tsbClose))
+            Assert.Equal("You have unsaved changes on this screen. Do you want to save them before closing?", AnswerMessageBox("No"))
+            WaitFor(Function() Ui(Function() Not form.Visible AndAlso MainWindow.ProgMode = JALRINO.modMain.Program_Modes.Lookup))
+            Assert.Equal("After", Stored("FNCHG").Name)
+            ClickNode("NodeUsers")
         Finally
             Api.DeleteSingleRecord("/hrwffunctions/1/FNCHG", "")
         End Try

@@ -208,6 +208,21 @@ Public Class GroupFormTests
         WaitFor(Function() OpenForm("frmGroupData") Is Nothing)
     End Sub
 
+    <Fact>
+    Public Sub AFormThatCannotLoadSaysSoAndGivesTheMainWindowBack()
+        ClickNode("NodeGroups")
+        SelectRecord("HRSTAFF")
+        TELTANORNetRestClients.Globals.GlobalAPICalls.SetBaseUrl("http://127.0.0.1:9", "TESTER")
+        Try
+            StartUi(Sub() ClickItem(MainWindow.tsbChange))
+            Assert.StartsWith("Unable to open the group form.", AnswerMessageBox("OK"))
+        Finally
+            TELTANORNetRestClients.Globals.GlobalAPICalls.SetBaseUrl(ApiUrl, "HRCLERK")
+        End Try
+        Assert.True(Ui(Function() MainWindow.treeMain.Enabled AndAlso MainWindow.ProgMode = Program_Modes.Lookup))
+        Assert.Null(OpenForm("frmGroupData"))
+    End Sub
+
     ''' <summary>Selects the Groups node (and a group) and opens the form with a main window item.</summary>
     Friend Shared Function Open(item As Func(Of ToolStripItem), Optional groupId As String = Nothing) As frmGroupData
         ClickNode("NodeGroups")

@@ -97,6 +97,12 @@ Public Class QueueFormTests
         AddQueue("QNAV", "ADAMS")
         Try
             Dim form As frmQueueData = Open(Function() MainWindow.tsbChange, "QNAV")
+            Ui(Sub() form.txtName.Text = "")
+            StartUi(Sub() form.cboPeers.SelectedValue = "PAYQ")
+            Assert.StartsWith("You have unsaved changes in this form.", AnswerMessageBox("Yes"))
+            Assert.StartsWith("Validation failed", AnswerMessageBox("OK"))
+            Assert.False(Ui(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm")), "asked again")
+            Assert.Equal("QNAV", Ui(Function() form.txtQueue.Text))
             Ui(Sub() form.txtName.Text = "Saved On Navigation")
             StartUi(Sub() ClickItem(form.tsbPrevious))
             Assert.Equal("You have unsaved changes on this screen. Do you want to save them?", AnswerMessageBox("Yes"))
