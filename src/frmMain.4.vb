@@ -11,37 +11,25 @@ Partial Public Class frmMain
     'Global Functions for populationg Inquiry window                               '
     '-------------------------------------------------------------------------------'
     Private Sub TreeNodeSelect(choice As String)
-        Dim webApiSyncCalls As WebApiSyncCalls(Of HrwfUserDto)
-        Dim webApiSyncCalls1 As WebApiSyncCalls(Of HrwfQueueDto)
-        Dim webApiSyncCalls2 As WebApiSyncCalls(Of HrwfRuleDto)
-        Dim webApiSyncCalls3 As WebApiSyncCalls(Of HrwfNodeDto)
-        Dim webApiSyncCalls4 As WebApiSyncCalls(Of HrwfRouteDto)
-        Dim webApiSyncCalls5 As WebApiSyncCalls(Of HrwfGroupDto)
-        Dim webApiSyncCalls6 As WebApiSyncCalls(Of HrwfFunctionDto)
-        Dim webApiSyncCalls7 As WebApiSyncCalls(Of HrwfAssociationDto)
-        Dim startError As Exception
-        Dim ex As Exception
-        Dim ex12 As Exception
-        Dim ex13 As Exception
-        Dim ex14 As Exception
-        Dim ex15 As Exception
-        Dim ex16 As Exception
-        Dim ex17 As Exception
+        Dim userApi As WebApiSyncCalls(Of HrwfUserDto)
+        Dim queueApi As WebApiSyncCalls(Of HrwfQueueDto)
+        Dim ruleApi As WebApiSyncCalls(Of HrwfRuleDto)
+        Dim nodeApi As WebApiSyncCalls(Of HrwfNodeDto)
+        Dim routeApi As WebApiSyncCalls(Of HrwfRouteDto)
+        Dim groupApi As WebApiSyncCalls(Of HrwfGroupDto)
+        Dim functionApi As WebApiSyncCalls(Of HrwfFunctionDto)
+        Dim associationApi As WebApiSyncCalls(Of HrwfAssociationDto)
         Dim i As Integer
-        Dim e18 As Exception
-        Dim ex110 As Exception
-        Dim ex111 As Exception
 
         ' The form stays disabled for the whole fetch and grid setup, so no second category can be
         ' chosen while the synchronous web call blocks. A failure while creating the cancellation
-        ' source is kept in startError and the load goes on anyway.
+        ' source is ignored and the load goes on anyway.
         Try
             Enabled = False
             cncs = New CancellationTokenSource
             cnc = cncs.Token
 
-        Catch exception1 As Exception
-            startError = exception1
+        Catch ex As Exception
         End Try
 
         ' The root node has no records of its own. It clears the grid and turns off the record
@@ -66,12 +54,12 @@ Partial Public Class frmMain
                     DisplayStatus("Searching...")
                     Dim message As String = ""
                     Dim list As List(Of HrwfUserDto) = Nothing
-                    webApiSyncCalls = New WebApiSyncCalls(Of HrwfUserDto)()
+                    userApi = New WebApiSyncCalls(Of HrwfUserDto)()
                     ' This is a synchronous call on the UI thread. The path is the category
                     ' segment plus the user's UserDiNo, e.g. "/hrwfusers/" and 12 give
                     ' "/hrwfusers/12". The list is bound even when the call fails. In that case
                     ' the returned message is shown and Count is not read.
-                    Dim found As Boolean = webApiSyncCalls.GetListOfRecords(String.Format("/hrwfusers/{0}", TELTANORClass.UserDiNo), list, message)
+                    Dim found As Boolean = userApi.GetListOfRecords(String.Format("/hrwfusers/{0}", TELTANORClass.UserDiNo), list, message)
                     __searchGridBindingSource.DataSource = list
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
@@ -98,8 +86,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception9 As Exception
-                        ex = exception9
+                    Catch ex As Exception
                     End Try
 
                     ' Columns are addressed by position, so these indexes follow the property
@@ -152,8 +139,7 @@ Partial Public Class frmMain
 
                         End With
 
-                    Catch exception10 As Exception
-                        ex12 = exception10
+                    Catch ex As Exception
                     End Try
 
                 ' Queues follow the same sequence as users: clear, fetch, bind, status, row
@@ -162,16 +148,16 @@ Partial Public Class frmMain
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
                     Dim errorMessage As String = ""
-                    Dim listOfRecords As List(Of HrwfQueueDto) = Nothing
-                    webApiSyncCalls1 = New WebApiSyncCalls(Of HrwfQueueDto)()
-                    Dim found As Boolean = webApiSyncCalls1.GetListOfRecords(String.Format("/hrwfqueues/{0}", TELTANORClass.UserDiNo), listOfRecords, errorMessage)
-                    __searchGridBindingSource.DataSource = listOfRecords
+                    Dim queues As List(Of HrwfQueueDto) = Nothing
+                    queueApi = New WebApiSyncCalls(Of HrwfQueueDto)()
+                    Dim found As Boolean = queueApi.GetListOfRecords(String.Format("/hrwfqueues/{0}", TELTANORClass.UserDiNo), queues, errorMessage)
+                    __searchGridBindingSource.DataSource = queues
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
-                        If (listOfRecords.Count <= 0) Then
+                        If (queues.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", queues.Count))
                         End If
                     Else
                         DisplayStatus(errorMessage)
@@ -186,8 +172,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception11 As Exception
-                        ex13 = exception11
+                    Catch ex As Exception
                     End Try
 
                     ' These indexes follow the HrwfQueueDto property order. Index 19 is the last
@@ -217,28 +202,27 @@ Partial Public Class frmMain
 
                         End With
 
-                    Catch exception12 As Exception
-                        ex14 = exception12
+                    Catch ex As Exception
                     End Try
 
                 ' Rules are fetched from "/hrwfrules/" with the same UserDiNo suffix.
                 Case "NodeRules"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
-                    Dim str3 As String = ""
-                    Dim listOfRecords1 As List(Of HrwfRuleDto) = Nothing
-                    webApiSyncCalls2 = New WebApiSyncCalls(Of HrwfRuleDto)()
-                    Dim found As Boolean = webApiSyncCalls2.GetListOfRecords(String.Format("/hrwfrules/{0}", TELTANORClass.UserDiNo), listOfRecords1, str3)
-                    __searchGridBindingSource.DataSource = listOfRecords1
+                    Dim errorMessage As String = ""
+                    Dim rules As List(Of HrwfRuleDto) = Nothing
+                    ruleApi = New WebApiSyncCalls(Of HrwfRuleDto)()
+                    Dim found As Boolean = ruleApi.GetListOfRecords(String.Format("/hrwfrules/{0}", TELTANORClass.UserDiNo), rules, errorMessage)
+                    __searchGridBindingSource.DataSource = rules
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
-                        If (listOfRecords1.Count <= 0) Then
+                        If (rules.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords1.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", rules.Count))
                         End If
                     Else
-                        DisplayStatus(str3)
+                        DisplayStatus(errorMessage)
                     End If
 
                     Try
@@ -250,8 +234,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception13 As Exception
-                        ex15 = exception13
+                    Catch ex As Exception
                     End Try
 
                     ' These indexes follow the HrwfRuleDto property order. Columns 7 to 14 are
@@ -279,28 +262,27 @@ Partial Public Class frmMain
 
                         End With
 
-                    Catch exception14 As Exception
-                        ex16 = exception14
+                    Catch ex As Exception
                     End Try
 
                 ' Nodes use the same fetch and status sequence as the other categories.
                 Case "NodeNodes"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
-                    Dim str4 As String = ""
-                    Dim listOfRecords2 As List(Of HrwfNodeDto) = Nothing
-                    webApiSyncCalls3 = New WebApiSyncCalls(Of HrwfNodeDto)()
-                    Dim found As Boolean = webApiSyncCalls3.GetListOfRecords(String.Format("/hrwfnodes/{0}", TELTANORClass.UserDiNo), listOfRecords2, str4)
-                    __searchGridBindingSource.DataSource = listOfRecords2
+                    Dim errorMessage As String = ""
+                    Dim nodes As List(Of HrwfNodeDto) = Nothing
+                    nodeApi = New WebApiSyncCalls(Of HrwfNodeDto)()
+                    Dim found As Boolean = nodeApi.GetListOfRecords(String.Format("/hrwfnodes/{0}", TELTANORClass.UserDiNo), nodes, errorMessage)
+                    __searchGridBindingSource.DataSource = nodes
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
-                        If (listOfRecords2.Count <= 0) Then
+                        If (nodes.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords2.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", nodes.Count))
                         End If
                     Else
-                        DisplayStatus(str4)
+                        DisplayStatus(errorMessage)
                     End If
 
                     Try
@@ -312,8 +294,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception15 As Exception
-                        ex17 = exception15
+                    Catch ex As Exception
 
                     End Try
 
@@ -336,28 +317,27 @@ Partial Public Class frmMain
                             Next
 
                         End With
-                    Catch exception16 As Exception
-                        e18 = exception16
+                    Catch ex As Exception
                     End Try
 
                 ' Routes use the same fetch and status sequence as the other categories.
                 Case "NodeRoutes"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
-                    Dim str5 As String = ""
-                    Dim listOfRecords3 As List(Of HrwfRouteDto) = Nothing
-                    webApiSyncCalls4 = New WebApiSyncCalls(Of HrwfRouteDto)()
-                    Dim found As Boolean = webApiSyncCalls4.GetListOfRecords(String.Format("/hrwfroutes/{0}", TELTANORClass.UserDiNo), listOfRecords3, str5)
-                    __searchGridBindingSource.DataSource = listOfRecords3
+                    Dim errorMessage As String = ""
+                    Dim routes As List(Of HrwfRouteDto) = Nothing
+                    routeApi = New WebApiSyncCalls(Of HrwfRouteDto)()
+                    Dim found As Boolean = routeApi.GetListOfRecords(String.Format("/hrwfroutes/{0}", TELTANORClass.UserDiNo), routes, errorMessage)
+                    __searchGridBindingSource.DataSource = routes
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
-                        If (listOfRecords3.Count <= 0) Then
+                        If (routes.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords3.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", routes.Count))
                         End If
                     Else
-                        DisplayStatus(str5)
+                        DisplayStatus(errorMessage)
                     End If
 
                     Try
@@ -369,8 +349,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception17 As Exception
-                        ex110 = exception17
+                    Catch ex As Exception
 
                     End Try
 
@@ -390,8 +369,7 @@ Partial Public Class frmMain
 
                         End With
 
-                    Catch exception18 As Exception
-                        ex111 = exception18
+                    Catch ex As Exception
 
                     End Try
 
@@ -399,24 +377,22 @@ Partial Public Class frmMain
                 Case "NodeGroups"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
-                    Dim str6 As String = ""
-                    Dim listOfRecords4 As List(Of HrwfGroupDto) = Nothing
-                    webApiSyncCalls5 = New WebApiSyncCalls(Of HrwfGroupDto)()
-                    Dim found As Boolean = webApiSyncCalls5.GetListOfRecords(String.Format("/hrwfgroups/{0}", TELTANORClass.UserDiNo), listOfRecords4, str6)
-                    __searchGridBindingSource.DataSource = listOfRecords4
+                    Dim errorMessage As String = ""
+                    Dim groups As List(Of HrwfGroupDto) = Nothing
+                    groupApi = New WebApiSyncCalls(Of HrwfGroupDto)()
+                    Dim found As Boolean = groupApi.GetListOfRecords(String.Format("/hrwfgroups/{0}", TELTANORClass.UserDiNo), groups, errorMessage)
+                    __searchGridBindingSource.DataSource = groups
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
-                        If (listOfRecords4.Count <= 0) Then
+                        If (groups.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords4.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", groups.Count))
                         End If
                     Else
-                        DisplayStatus(str6)
+                        DisplayStatus(errorMessage)
                     End If
 
-                    ' ex12 is shared with the users branch. Only one Case runs per call, so
-                    ' reusing it changes nothing.
                     Try
                         If (booUpdateRefresh) Then
                             qgResults.GoToRow(_HeldRefreshRow)
@@ -426,8 +402,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception19 As Exception
-                        ex12 = exception19
+                    Catch ex As Exception
                     End Try
 
                     ' These indexes follow the HrwfGroupDto property order. Columns 7 to 15 are
@@ -456,8 +431,7 @@ Partial Public Class frmMain
 
                         End With
 
-                    Catch exception20 As Exception
-                        ex13 = exception20
+                    Catch ex As Exception
                     End Try
 
                 ' This is the only category keyed by the logon district from GlobalAPICalls rather
@@ -465,20 +439,20 @@ Partial Public Class frmMain
                 Case "NodeFunctions"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
-                    Dim str7 As String = ""
-                    Dim listOfRecords5 As List(Of HrwfFunctionDto) = Nothing
-                    webApiSyncCalls6 = New WebApiSyncCalls(Of HrwfFunctionDto)()
-                    Dim found As Boolean = webApiSyncCalls6.GetListOfRecords(String.Format("/hrwffunctions/{0}", GlobalAPICalls.GetLogonDistrict()), listOfRecords5, str7)
-                    __searchGridBindingSource.DataSource = listOfRecords5
+                    Dim errorMessage As String = ""
+                    Dim functions As List(Of HrwfFunctionDto) = Nothing
+                    functionApi = New WebApiSyncCalls(Of HrwfFunctionDto)()
+                    Dim found As Boolean = functionApi.GetListOfRecords(String.Format("/hrwffunctions/{0}", GlobalAPICalls.GetLogonDistrict()), functions, errorMessage)
+                    __searchGridBindingSource.DataSource = functions
                     qgResults.DataSource = __searchGridBindingSource
                     If found Then
-                        If (listOfRecords5.Count <= 0) Then
+                        If (functions.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords5.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", functions.Count))
                         End If
                     Else
-                        DisplayStatus(str7)
+                        DisplayStatus(errorMessage)
                     End If
 
                     ' No column setup follows for functions. The grid shows every bound column
@@ -492,41 +466,39 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception21 As Exception
-                        ex14 = exception21
+                    Catch ex As Exception
 
                     End Try
 
-                ' Only this category guards the web call itself. An exception leaves flag False
-                ' and listOfRecords6 Nothing, and the exception's message is shown in the
+                ' Only this category guards the web call itself. An exception leaves found False
+                ' and associations Nothing, and the exception's message is shown in the
                 ' status.
                 Case "NodeAssociations"
                     qgResults.DataSource = Nothing
                     DisplayStatus("Searching...")
-                    Dim str8 As String = ""
-                    Dim listOfRecords6 As List(Of HrwfAssociationDto) = Nothing
-                    webApiSyncCalls7 = New WebApiSyncCalls(Of HrwfAssociationDto)()
-                    Dim flag As Boolean = False
+                    Dim errorMessage As String = ""
+                    Dim associations As List(Of HrwfAssociationDto) = Nothing
+                    associationApi = New WebApiSyncCalls(Of HrwfAssociationDto)()
+                    Dim found As Boolean = False
                     Try
-                        flag = webApiSyncCalls7.GetListOfRecords(String.Format("/hrwfassociations/{0}", TELTANORClass.UserDiNo), listOfRecords6, str8)
+                        found = associationApi.GetListOfRecords(String.Format("/hrwfassociations/{0}", TELTANORClass.UserDiNo), associations, errorMessage)
 
-                    Catch exception22 As Exception
-                        Dim exception1 As Exception = exception22
-                        str8 = exception22.Message
+                    Catch ex As Exception
+                        errorMessage = ex.Message
 
                     End Try
                     ' When the call failed, Nothing is bound here, which leaves the grid without
                     ' rows.
-                    __searchGridBindingSource.DataSource = listOfRecords6
+                    __searchGridBindingSource.DataSource = associations
                     qgResults.DataSource = __searchGridBindingSource
-                    If (flag) Then
-                        If (listOfRecords6.Count <= 0) Then
+                    If (found) Then
+                        If (associations.Count <= 0) Then
                             DisplayStatus("No records found.")
                         Else
-                            DisplayStatus(String.Format("{0} record(s) found.", listOfRecords6.Count))
+                            DisplayStatus(String.Format("{0} record(s) found.", associations.Count))
                         End If
                     Else
-                        DisplayStatus(str8)
+                        DisplayStatus(errorMessage)
                     End If
 
                     Try
@@ -538,8 +510,7 @@ Partial Public Class frmMain
                             qgResults.GoToRow(0)
                         End If
 
-                    Catch exception23 As Exception
-                        Dim exception4 As Exception = exception23
+                    Catch ex As Exception
 
                     End Try
 
@@ -568,8 +539,7 @@ Partial Public Class frmMain
 
                         End With
 
-                    Catch exception24 As Exception
-                        Dim exception5 As Exception = exception24
+                    Catch ex As Exception
 
                     End Try
 
@@ -595,7 +565,7 @@ Partial Public Class frmMain
         Try
             qgResults.ClearGrid()
 
-        Catch exception1 As Exception
+        Catch ex As Exception
 
         End Try
 
