@@ -57,7 +57,7 @@ Partial Friend Class frmQueueData
 						Case Else
 					End Select
 				End If
-				'MMR-800 4/12/13 Catch Index = 0 (item at label to combobox) but code did not stop there. Error
+				'Catch Index = 0 (item at label to combobox) but code did not stop there. Error
 				'   was thrown when class tried to load NULL Queue record.
 				Try
 					' Remembers the value to roll back to on Cancel or a failed save. If
@@ -131,7 +131,7 @@ Partial Friend Class frmQueueData
 
 			Case modMain.Program_Modes.Change
 				_MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ModeChange
-				'MMR-90 Don't turn on a save button or menu choice if the user doesn't have write access
+				'Don't turn on a save button or menu choice if the user doesn't have write access
 				If GlobalWriteAccess Then
 					tsbSave.Enabled = True
 					tsbSaveClose.Enabled = True
@@ -160,11 +160,11 @@ Partial Friend Class frmQueueData
 			Case modMain.Program_Modes.AddNew, modMain.Program_Modes.AddFrom
 				_MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ModeAdd
 				tslMode.Text = "Add"
-				'MMR-85 -Add toolbar gets disabled by a call to SetFormMode from Approval Queues form.
+				'Add toolbar gets disabled by a call to SetFormMode from Approval Queues form.
 				'   The controls for this call to SetFormMode occur before the first two lines of
 				'  SetforToolBar which enables the toolbar and the second sets their tooltip text.
 				'   We will go there and not mess with the toolbar here.
-				'MMR-90 Don't turn on a save button or menu choice if the user doesn't have write access
+				'Don't turn on a save button or menu choice if the user doesn't have write access
 				If GlobalWriteAccess Then
 					tsbSave.Enabled = True
 					tsmSave.Enabled = True
@@ -388,7 +388,7 @@ Partial Friend Class frmQueueData
 			Exit Sub
 		End If
 
-		'MMR-90 If not SaveData() after being called from Add or Update
+		'If not SaveData() after being called from Add or Update
 		'   and SaveData comes back true because either no data was saved or
 		'   data is saved, then close form.
 		Me.Close()
