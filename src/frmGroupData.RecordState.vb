@@ -101,7 +101,7 @@ Partial Class frmGroupData
             Exit Sub
         End If
 
-        If Me.IsAnythingDirty = True And _MyMode <> 0 Then
+        If Me.IsAnythingDirty = True And _MyMode <> DATA_FORM_MODE.INSPECTION_MODE Then
             Dim Answer As Windows.Forms.DialogResult
             Answer = MessageBox.Show("You have unsaved changes in this form. Do you want to save them before moving to another record?", "Save Dialog", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 

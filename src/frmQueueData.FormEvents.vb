@@ -32,7 +32,7 @@ Partial Friend Class frmQueueData
 				Dim picked As Object = cboPeers.SelectedValue
 				'If changing to a different record by using the Peer combobox (not for navigation),
 				'check whether changes have been made. If so, ask whether to save them
-				If IsAnythingDirty() And _MyMode = 1 Then
+				If IsAnythingDirty() And _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ModeChange Then
 					Select Case MessageBox.Show("You have unsaved changes in this form. Do you want to save them before moving to another record?", "Save Dialog", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
 						Case DialogResult.No
 							'Clear only the flag that form data has been changed, so we won't check for changed
@@ -254,7 +254,7 @@ Partial Friend Class frmQueueData
 	End Sub
 
 	Private Sub qgUsers_CellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles qgUsers.CellMouseUp
-		If _mainForm.ProgMode = 0 Then Exit Sub
+		If _mainForm.ProgMode = modMain.Program_Modes.Inspect Then Exit Sub
 		Try
 			Dim intRowNum As Integer = CType(e.RowIndex, Integer)
 			Dim intColumn As Integer = CType(e.ColumnIndex, Integer)
@@ -344,7 +344,7 @@ Partial Friend Class frmQueueData
 	Private Function ShouldNavigate() As Boolean
 		Dim bol As Boolean = True
 		'If form is in Inspect mode, always allow navigation
-		If _MyMode <> 1 Then
+		If _MyMode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ModeChange Then
 			Return bol
 		End If
 
@@ -501,7 +501,7 @@ Partial Friend Class frmQueueData
 	End Sub
 
 	Private Sub qgUsers_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles qgUsers.CellValueChanged
-		If _mainForm.ProgMode = 0 Then Exit Sub
+		If _mainForm.ProgMode = modMain.Program_Modes.Inspect Then Exit Sub
 		' _IsProgChange is True while the default cells below are written, so those writes return
 		' here instead of being processed again.
 		If _IsProgChange Then Exit Sub  'Special fix when Default value used to populate additional cells
@@ -538,7 +538,7 @@ Partial Friend Class frmQueueData
 
 	Private Sub qgUsers_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles qgUsers.RowEnter
 		' Any row entered, including the new-row line, enables all three grid buttons.
-		If _MyMode = 0 Then Exit Sub
+		If _MyMode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ModeInspect Then Exit Sub
 		_LastGridRow = e.RowIndex
 		SetGridButtons(2)
 	End Sub

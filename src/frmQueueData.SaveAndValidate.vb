@@ -491,7 +491,7 @@ Partial Friend Class frmQueueData
 
             ' In this mode the user list is replaced by the record's own timeout user, so that
             ' value can be shown.
-            If _mainForm.ProgMode = 0 Then
+            If _mainForm.ProgMode = modMain.Program_Modes.Inspect Then
                 cboAndOrUser.Clear()
                 cboAndOrUser.AddItem(.RqqeTimeOutUser)
             End If
