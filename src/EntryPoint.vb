@@ -167,15 +167,12 @@ Module EntryPoint
 
         GetUserSecurity()
 
-        ' These values are set after GetUserSecurity, whatever the server returned.
-        _UserSecurity._Security_Parms.Add("Users", True)
-        _UserSecurity._Security_Parms.Add("Groups", True)
-        _UserSecurity._Security_Parms.Add("Queues", True)
-        _UserSecurity._Security_Parms.Add("Nodes", True)
-        _UserSecurity._Security_Parms.Add("Rules", True)
-        _UserSecurity._Security_Parms.Add("Routes", True)
-        _UserSecurity._Security_Parms.Add("SuperUser", True)
-        _UserSecurity._Security_Parms.Add("NoPerms", False)
+        ' The user's rights come from the server's reply; ProcUserSecurity ends the wait.
+        _InfoReturned = False
+        LoadUserSecurity()
+        Do Until _InfoReturned
+            Application.DoEvents()
+        Loop
 
         ShowProgress(ApplicationFriendlyName, "Finished Loading User Security.", 39, bForce:=True)
 

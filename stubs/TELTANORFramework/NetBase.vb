@@ -249,7 +249,11 @@ Namespace TELTANORSystem.TELTANORNetBase
         End Sub
     End Class
 
-    ''' <summary>A socket to the application server. No server is here: commands go nowhere.</summary>
+    ''' <summary>
+    ''' A socket to the application server. No server is here: the user's workflow security request
+    ''' (command 15/02) is answered from the sign-on key USERSEC.HRWF, one 10-character record (none
+    ''' when the key is blank); other commands go nowhere.
+    ''' </summary>
     Public Class TELTANORSocketProxy
         Public Property TaskInfo As TELTANORDataStructures.ServerTaskInfo
         Public ReadOnly Property ServerDataType As String = "ASCII"
@@ -265,6 +269,22 @@ Namespace TELTANORSystem.TELTANORNetBase
         End Enum
 
         Public Sub SendCommand(command As TELTANORDataStructures.ServerCommandInfo)
+            If command.Command <> "15" OrElse command.SubCommand <> "02" Then Return
+            Dim record As String = TELTANORClass.SignonValue("USERSEC.HRWF")
+            ' The reply comes later, from the sender's message loop, as a server's reply does.
+            Dim answer As New System.Windows.Forms.Timer With {.Interval = 1}
+            AddHandler answer.Tick, Sub()
+                                        answer.Dispose()
+                                        Reply("01", "")
+                                        If record <> "" Then Reply("02", record)
+                                        Reply(If(record <> "", "03", "04"), "")
+                                    End Sub
+            answer.Start()
+        End Sub
+
+        Private Sub Reply(status As String, info As String)
+            Dim header As New MessageHeaderNET With {.strCmd = "15", .strStatus = status}
+            SocketCallBack.SCK_CB_ProcessCommand(Me, header, info, ServerRequestStatus.Complete)
         End Sub
 
         Public Shared Function GetAdditionalSocket(name As String, taskInfo As TELTANORDataStructures.ServerTaskInfo, server As String, port As String, callBack As ISocketCallback) As TELTANORSocketProxy

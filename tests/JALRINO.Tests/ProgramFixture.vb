@@ -31,7 +31,7 @@ Public Class ProgramFixture
                                  Dim unused As Form = EntryPoint._mainForm
                                  Dim handle As IntPtr = _UiThreadControl.Handle
                                  typeReady.Set()
-                                 EntryPoint.main({"WEBAPIURL=" & ApiUrl, "DataPath=" & DataPath})
+                                 EntryPoint.main({"WEBAPIURL=" & ApiUrl, "DataPath=" & DataPath, "USERSEC.HRWF=YYYNYYNNNY"})
                              End Sub)
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True

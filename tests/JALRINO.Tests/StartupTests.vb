@@ -19,6 +19,9 @@ Public Class StartupTests
         Assert.Equal({"FUND", "FUNCTION", "OBJECT"}, layout.AcFieldId)
         Assert.Equal({2, 3, 4}, layout.AcFieldLen)
         Assert.Null(EntryPoint.ReturnGLDSYSDistrictMF("9", "25"))
+        ' The rights are the server's reply to the sign-on's record "YYYNYYNNNY": all but nodes, super user.
+        Assert.False(EntryPoint._UserSecurity.Nodes)
+        Assert.True(EntryPoint._UserSecurity.Routes AndAlso EntryPoint._UserSecurity.SuperUser)
     End Sub
 
     <Fact>
