@@ -722,19 +722,13 @@ Partial Public Class frmAssociationsData
             If Not ValidateData() Then Return savedOK
 
             'update database
-            Dim db As New TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationForUpdateDto
+            ' The flags and reserve field this form does not show keep their stored values.
+            Dim db As TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationForUpdateDto = MapRecordToUpdateDTO(CType(__bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationDto))
 
             db.MiscFlag01 = cmbSuperUser.SelectedValue.ToString()
             db.MiscFlag02 = cmbDisplayChangeLog.SelectedValue.ToString()
             db.MiscFlag03 = cmbChangeAuthority.SelectedValue.ToString()
             db.MiscFlag04 = cmbDeleteAuthority.SelectedValue.ToString()
-            db.MiscFlag05 = ""
-            db.MiscFlag06 = ""
-            db.MiscFlag07 = ""
-            db.MiscFlag08 = ""
-            db.MiscFlag09 = ""
-            db.MiscFlag10 = ""
-            db.Rfu = ""
 
             If db Is Nothing Then
                 DisplayStatus("Error setting up data to update")
@@ -771,6 +765,8 @@ Partial Public Class frmAssociationsData
                 savedOK = False
             End If
         End If
+        ' What was saved is no longer an unsaved change.
+        If savedOK Then __isDirty = False
         Return savedOK
     End Function
 
@@ -945,6 +941,16 @@ Partial Public Class frmAssociationsData
             .DataSource = New TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationForCreationDto
             .ResetBindings(False)
         End With
+        ' The fields are not bound to the record, so they are set back here as a new form shows
+        ' them: the first function, no type or id, and GLOBAL flags.
+        cboFunctions.SelectedIndex = 0
+        cboTypes.SelectedIndex = -1
+
+        cboId.DataSource = Nothing
+        cmbSuperUser.SelectedIndex = 0
+        cmbDisplayChangeLog.SelectedIndex = 0
+        cmbChangeAuthority.SelectedIndex = 0
+        cmbDeleteAuthority.SelectedIndex = 0
         cboFunctions.Focus()
     End Sub
 
@@ -1048,7 +1054,7 @@ Partial Public Class frmAssociationsData
 #End Region
 
     Private Function MapRecordToUpdateDTO(holdRec As TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationDto) As TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationForUpdateDto
-        ' Copies all ten flags and Rfu unchanged. SaveData instead blanks flags 05 to 10 and Rfu.
+        ' Copies all ten flags and Rfu unchanged. SaveData then sets flags 01 to 04 from the combos.
         Return New TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationForUpdateDto With {
             .MiscFlag01 = holdRec.MiscFlag01,
             .MiscFlag02 = holdRec.MiscFlag02,

@@ -26,7 +26,7 @@ Public Class AssociationsDataTests
 
     <Fact>
     Public Sub ChangeSavesTheFlagsAndCloseAsksFirst()
-        Api.AddSingleRecord("/hrwfassociations/1/REPL/USER", Nothing, "", New HrwfAssociationForCreationDto With {.AssociationId = "ADAMS", .MiscFlag01 = " ", .MiscFlag02 = " ", .MiscFlag03 = " ", .MiscFlag04 = " "})
+        Api.AddSingleRecord("/hrwfassociations/1/REPL/USER", Nothing, "", New HrwfAssociationForCreationDto With {.AssociationId = "ADAMS", .MiscFlag01 = " ", .MiscFlag02 = " ", .MiscFlag03 = " ", .MiscFlag04 = " ", .MiscFlag05 = "X", .Rfu = "R"})
         Try
             Dim form As frmAssociationsData = Open(MainWindow.tsbChange, "REPL", "USER", "ADAMS")
             Pick(form.cmbDeleteAuthority, "Y")
@@ -34,6 +34,8 @@ Public Class AssociationsDataTests
             Assert.Equal("Update Successful", Status(form))
             ' GLOBAL takes the user's own flag: ADAMS is a super user who may display the change log and change.
             Assert.Equal({"Y", "Y", "Y", "Y"}, Flags(Stored("REPL/USER/ADAMS")))
+            ' The flags the form does not show keep their stored values.
+            Assert.Equal({"X", "R"}, {Stored("REPL/USER/ADAMS").MiscFlag05, Stored("REPL/USER/ADAMS").Rfu})
             Assert.Equal("HRCLERK", Ui(Function() CStr(MainWindow.qgResults.CurrentRow.Cells(17).Value)))
 
             Pick(form.cmbSuperUser, "N")
@@ -52,6 +54,13 @@ Public Class AssociationsDataTests
         Try
             Dim form As frmAssociationsData = Open(MainWindow.tsbAddNew, "EXTRA", "USER", "CLARK")
             Assert.Equal({"", ""}, Ui(Function() {form.cboTypes.Text, form.cboId.Text}))
+            Dim fresh As String() = Shown(form)
+            Pick(form.cboFunctions, "REPL")
+            Pick(form.cboTypes, "USER")
+            Pick(form.cboId, "DAVIS")
+            Pick(form.cmbSuperUser, "N")
+            Ui(Sub() ClickItem(form.tsbClear))
+            Assert.Equal(fresh, Shown(form))
             Pick(form.cboFunctions, "REPL")
             Pick(form.cboTypes, "USER")
             Pick(form.cboId, "DAVIS")
