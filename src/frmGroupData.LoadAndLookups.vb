@@ -57,21 +57,19 @@ Partial Friend Class frmGroupData
                 Exit Sub
             ElseIf mResp = DialogResult.Yes Then
 
-                ' validate form entries
-                If ValidateFields() Then
-                    ' save changes
-                    If Not SaveData() Then
-                        _HandleSelection = False
-                        cboPeers.SelectedValue = _oldGroupValue
-                        Exit Sub
-                    End If
-                    ' Queued window messages are processed after the save, before the new
-                    ' selection is recorded. The save reloaded the list under the combo, so the
-                    ' group picked is selected again.
-                    Application.DoEvents()
-                    cboPeers.SelectedValue = picked
-
+                ' validate form entries, then save changes; edits that fail either stay on the
+                ' old group
+                If Not ValidateFields() OrElse Not SaveData() Then
+                    _HandleSelection = False
+                    cboPeers.SelectedValue = _oldGroupValue
+                    Exit Sub
                 End If
+                ' Queued window messages are processed after the save, before the new
+                ' selection is recorded. The save reloaded the list under the combo, so the
+                ' group picked is selected again.
+                Application.DoEvents()
+                cboPeers.SelectedValue = picked
+
             End If
         End If
 

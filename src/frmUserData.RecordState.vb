@@ -113,16 +113,15 @@ Partial Friend Class frmUserData
                     cboPeers.SelectedValue = _oldUserValue
                     Exit Sub
                 ElseIf intResult = DialogResult.Yes Then
-                    If ValidateFields() Then
-                        If Not SaveData() Then
-                            _HandleSelection = False
-                            cboPeers.SelectedValue = _oldUserValue
-                            Exit Sub
-                        Else
-                            Application.DoEvents()
-                            ' The save reloaded the list under the combo; the user picked is shown again.
-                            cboPeers.SelectedValue = picked
-                        End If
+                    ' Edits that fail validation or the save stay on the old user.
+                    If Not ValidateFields() OrElse Not SaveData() Then
+                        _HandleSelection = False
+                        cboPeers.SelectedValue = _oldUserValue
+                        Exit Sub
+                    Else
+                        Application.DoEvents()
+                        ' The save reloaded the list under the combo; the user picked is shown again.
+                        cboPeers.SelectedValue = picked
                     End If
                 End If
             End If

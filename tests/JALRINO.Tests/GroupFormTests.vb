@@ -120,6 +120,12 @@ Public Class GroupFormTests
         StartUi(Sub() ClickItem(f.tsbNext))
         Assert.Equal("You have unsaved changes in this form. Do you want to save them before moving to another record?", AnswerMessageBox("Cancel"))
         Assert.Equal({"GASK", "Not kept"}, Ui(Function() {f.txtGroup.Text, f.txtName.Text}))
+        Ui(Sub() f.txtName.Text = "")
+        StartUi(Sub() ClickItem(f.tsbNext))
+        AnswerMessageBox("Yes")
+        Assert.EndsWith("Group Name is Blank", AnswerMessageBox("OK"))
+        Assert.Equal("GASK", Ui(Function() f.txtGroup.Text))
+        Ui(Sub() f.txtName.Text = "Not kept")
 
         StartUi(Sub() ClickItem(f.tsmNext))
         AnswerMessageBox("Yes")

@@ -103,6 +103,13 @@ Public Class UserFormTests
             StartUi(Sub() ClickItem(form.tsbPrevious))
             Assert.Equal("You have unsaved changes on this screen. Do you want to save them?", AnswerMessageBox("Cancel"))
             Assert.Equal({"FOSTER", "first@x.example"}, Ui(Function() {CStr(form.cboPeers.SelectedValue), form.txtNotifyAddress.Text}))
+            ' Yes with edits that fail validation stays on the user, edits kept.
+            Ui(Sub() Enter(form.cboNotifyMethod, Sub() form.cboNotifyMethod.Text = ""))
+            StartUi(Sub() form.cboPeers.SelectedValue = "DAVIS")
+            Assert.StartsWith("You have unsaved changes in this form.", AnswerMessageBox("Yes"))
+            Assert.StartsWith("Validation failed", AnswerMessageBox("OK"))
+            Assert.Equal({"FOSTER", "first@x.example"}, Ui(Function() {CStr(form.cboPeers.SelectedValue), form.txtNotifyAddress.Text}))
+            Ui(Sub() Enter(form.cboNotifyMethod, Sub() form.cboNotifyMethod.SelectedValue = "E"))
 
             StartUi(Sub() ClickItem(form.tsbPrevious))
             AnswerMessageBox("Yes")
