@@ -607,7 +607,7 @@ Partial Friend Class frmGlobalRoute
 
         With _DTGridBegin
             .Columns.Add("Route")
-            .Columns.Add("Sequence")
+            .Columns.Add("Sequence", GetType(Integer))
             ' Copied after both columns exist so the end table gets the same Route/Sequence
             ' schema. This replaces the instance declared on the class.
             _DTGridEnd = .Copy
@@ -764,8 +764,7 @@ Partial Friend Class frmGlobalRoute
 
         Next row
 
-        ' Sequence was added without a type, so it is a String column and this sort is textual:
-        ' "10" sorts before "2".
+        ' Sequence is an Integer column, so route 10 sorts after route 2.
         _DTGridBegin.DefaultView.Sort = "Sequence asc"
         _DTGridEnd.DefaultView.Sort = "Sequence asc"
 

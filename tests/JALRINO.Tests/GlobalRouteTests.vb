@@ -105,6 +105,23 @@ Public Class GlobalRouteTests
     End Sub
 
     <Fact>
+    Public Sub TenOrMoreRoutesShowInTheirSequenceOrder()
+        Dim body As New HrwfGlobalRouteRecForCreationDto
+        For seq As Integer = 1 To 10
+            body.GlobalRoutes.Add(New HrwfGlobalRouteForCreationDto With {.GroupId = "$GLOBAL$BEG", .RouteId = If(seq = 2, "RTPAY", "RTHR"), .SeqNo = CStr(seq)})
+        Next
+        Assert.True(New WebApiSyncCalls(Of HrwfGlobalRouteDto)().AddSingleRecord("/hrwfglobalroutes/1/DOCDEL", Nothing, "", body))
+        Dim form As frmGlobalRoute = OpenGlobalRoutes()
+        Try
+            ChooseFunction(form, "DOCDEL")
+            Assert.Equal({"RTHR", "RTPAY", "RTHR"}, Routes(form.qgBegRoutes).Take(3))
+        Finally
+            Ui(Sub() ClickItem(form.tsbClose))
+            SetApiRoutes("DOCDEL")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AFailedSaveOnAFunctionChangeKeepsTheEditsOnTheirFunction()
         Dim form As frmGlobalRoute = OpenGlobalRoutes()
         Try
