@@ -619,6 +619,8 @@ Public Class frmFunctionData
     End Sub
 
     Private Sub __bindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles __bindingSource.CurrentChanged
+        ' A list left empty, as by a refresh that failed, has no record to show.
+        If __bindingSource.Current Is Nothing Then Exit Sub
         If __mode = DATA_FORM_MODE.Change Then
             DisplayStatus(String.Empty)
             Dim updateData As HrwfFunctionForUpdateDto

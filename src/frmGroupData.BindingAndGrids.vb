@@ -144,11 +144,13 @@ Partial Class frmGroupData
             End If
 
         Catch ex As Exception
+            ' The record is only partly shown; the status says why.
+            DisplayStatus(ex.Message)
         End Try
 
         ' Binding the controls above raises CheckedChanged, SelectedValueChanged and
         ' CellValueChanged, and their handlers set this flag. It has to be cleared last. It is
-        ' also cleared after the Catch has swallowed a binding error.
+        ' also cleared after a binding error.
         _DirtyFields = False
     End Sub
 

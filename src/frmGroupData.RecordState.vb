@@ -173,6 +173,8 @@ Partial Class frmGroupData
     ''' routes are shown.
     ''' </summary>
     Private Sub __bindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles __bindingSource.CurrentChanged
+        ' A list left empty, as by a refresh that failed, has no record to show.
+        If __bindingSource.Current Is Nothing Then Exit Sub
 
         If _DTGridUser.Columns.Count = 0 Then
             _DTGridUser.Columns.Add("UserID")

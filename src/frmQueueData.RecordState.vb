@@ -180,6 +180,8 @@ Partial Friend Class frmQueueData
     End Sub
 
     Private Sub __bindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles __bindingSource.CurrentChanged
+        ' A list left empty, as by a refresh that failed, has no record to show.
+        If __bindingSource.Current Is Nothing Then Exit Sub
         ' Edits are bound to a new update DTO, leaving the selected HrwfQueueDto unchanged.
         Dim holdRec As HrwfQueueForUpdateDto = MapRecordToUpdateDTO(__bindingSource.Current)
 

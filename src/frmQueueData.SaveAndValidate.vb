@@ -197,8 +197,8 @@ Partial Friend Class frmQueueData
                     .MiscFlag05 = "N"
                 End If
 
-                ' A blank days box is sent as 0. Any other text goes through CDec, which throws on
-                ' text that isn't a number.
+                ' A blank days box is sent as 0. Any other text goes through CDec; ValidateFields
+                ' has checked that it is a number.
                 If txtTimeOutDays.Text <> "" Then
                     .Days = CDec(txtTimeOutDays.Text)
                 Else
@@ -376,8 +376,8 @@ Partial Friend Class frmQueueData
         Catch
         End Try
 
-        ' Checks run in order: queue id, then name, then grid. The first failure sets the status
-        ' text and focus, and the later checks are skipped.
+        ' Checks run in order: queue id, then name, then days, then grid. The first failure sets the
+        ' status text and focus, and the later checks are skipped.
         booResult = True
         If Trim(txtQueue.Text) = "" Then
             tslQueue.Text = "Queue ID is Blank"
@@ -389,6 +389,12 @@ Partial Friend Class frmQueueData
             booResult = False
             FormHolding(False)
             txtName.Focus()
+        ElseIf Trim(txtTimeOutDays.Text) <> "" AndAlso Not IsNumeric(txtTimeOutDays.Text) Then
+            ' Typing takes digits only, but pasted text is not filtered; SaveData converts the days.
+            tslQueue.Text = "Time-Out Days is not a number"
+            booResult = False
+            FormHolding(False)
+            txtTimeOutDays.Focus()
         Else
             '*** check the grid for errors
             If Not GridValCheck() Then

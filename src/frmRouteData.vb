@@ -1540,6 +1540,8 @@ Friend Class frmRouteData
     ''' <param name="e">Arguments from the event.</param>
     ''' <remarks>Binding has changed by changing of selected record.</remarks>
     Private Sub __bindingSource_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles __bindingSource.CurrentChanged
+        ' A list left empty, as by a refresh that failed, has no record to show.
+        If __bindingSource.Current Is Nothing Then Exit Sub
         ' Columns are created only on first use. BindData and this handler both fill the same
         ' table.
         If _DTGridNode.Columns.Count = 0 Then

@@ -180,6 +180,8 @@ Partial Public Class frmRulesData
     End Sub
 
     Private Sub __bindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles __bindingSource.CurrentChanged
+        ' A list left empty, as by a refresh that failed, has no record to show.
+        If __bindingSource.Current Is Nothing Then Exit Sub
         If __mode = DATA_FORM_MODE.CreateMode Then
             'set account boxes mask
             Dim accounts = CType(__bindingSource.Current, HrwfRuleForCreationDto).HrwfRuleAcct

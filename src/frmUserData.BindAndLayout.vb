@@ -295,6 +295,8 @@ Partial Friend Class frmUserData
         End Try
       End If
     Catch ex As Exception
+      ' The record is only partly shown; the status says why.
+      DisplayStatus(ex.Message)
     End Try
   End Sub
 

@@ -143,6 +143,8 @@ Partial Friend Class frmUserData
     ''' in the grids are replaced.
     ''' </summary>
     Private Sub __bindingSource_CurrentChanged(sender As Object, e As EventArgs) Handles __bindingSource.CurrentChanged
+        ' A list left empty, as by a refresh that failed, has no record to show.
+        If __bindingSource.Current Is Nothing Then Exit Sub
         ' The schema is built once, on the first record, and later records reuse it. Only the rows
         ' are cleared.
         If _DTGridGroup.Columns.Count = 0 Then

@@ -227,6 +227,16 @@ Public Class GroupFormTests
         End Try
         Assert.True(Ui(Function() MainWindow.treeMain.Enabled AndAlso MainWindow.ProgMode = Program_Modes.Lookup))
         Assert.Null(OpenForm("frmGroupData"))
+
+        ' A record the form can show only in part opens with the reason in the status.
+        AddGroup("GNOUSER", {Nothing}, {})
+        Try
+            Dim f As frmGroupData = Open(Function() MainWindow.tsbInspect, "GNOUSER")
+            Assert.Contains("Object reference", Ui(Function() f.tslGroup.Text))
+            CloseForm(f)
+        Finally
+            Call New WebApiSyncCalls(Of HrwfGroupDto)().DeleteSingleRecord("/hrwfgroups/1/GNOUSER", "")
+        End Try
     End Sub
 
     ''' <summary>Selects the Groups node (and a group) and opens the form with a main window item.</summary>

@@ -189,6 +189,9 @@ Public Class QueueFormTests
         Ui(Sub() form.txtQueue.Text = "QVAL")
         Assert.Equal("Queue Name is Blank", SaveFails(form))
         Ui(Sub() form.txtName.Text = "Validated")
+        Ui(Sub() form.txtTimeOutDays.Text = "12 days")
+        Assert.Equal("Time-Out Days is not a number", SaveFails(form))
+        Ui(Sub() form.txtTimeOutDays.Text = "")
         AddUser(form, "ADAMS", "")
         Assert.Equal("Queue Owner is a required Users field.", SaveFails(form))
         For Each check As String() In {({"Notification", "Notification is a required Users field."}), ({"Approval", "Approval is a required Users field."})}
