@@ -234,14 +234,13 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Each branch casts the BindingSource's current item to that node's DTO type. A data source
     ''' that is not a BindingSource, or an item of another type, throws in the cast and lands in
-    ''' that branch's Catch.
+    ''' that branch's Catch, which shows the error and releases the form.
     ''' </summary>
     Private Sub cmdDelete()
         Dim strResponse As String
         ' Row index is captured before the grid is cleared and reloaded.
         _HeldDelRow = qgResults.RowIndex
-        ' The form stays held during the synchronous web call and is released on each path that
-        ' completes.
+        ' The form stays held during the synchronous web call and is released on every path out.
         FormHolding(True)
         Select Case _SelectedTreeNode
             Case "NodeUsers"
@@ -253,6 +252,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfUserDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -280,7 +280,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
             Case "NodeQueues"
                 Try
@@ -291,6 +292,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfQueueDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -315,6 +317,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
             Case "NodeRules"
                 Try
@@ -325,6 +329,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfRuleDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -348,7 +353,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
 
             Case "NodeNodes"
@@ -360,6 +366,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfNodeDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -384,7 +391,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
 
             Case "NodeGroups"
@@ -396,6 +404,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfGroupDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -420,7 +429,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
             Case "NodeRoutes"
                 Try
@@ -431,6 +441,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfRouteDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -455,7 +466,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
             Case "NodeFunctions"
                 Try
@@ -466,6 +478,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfFunctionDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -490,7 +503,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
             Case "NodeAssociations"
                 Try
@@ -501,6 +515,7 @@ Partial Public Class frmMain
                     recSelected = CType(bindingSource.Current, TELTANORNetRestClients.DTO.HRSPay.HrwfAssociationDto)
 
                     If recSelected Is Nothing Then
+                        FormHolding(False)
                         Exit Sub
                     End If
 
@@ -524,7 +539,8 @@ Partial Public Class frmMain
                     End If
                     FormHolding(False)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                    FormHolding(False)
                 End Try
             Case Else
                 FormHolding(False)
