@@ -121,7 +121,7 @@ Public Class GroupFormTests
         Assert.Equal("You have unsaved changes in this form. Do you want to save them before moving to another record?", AnswerMessageBox("Cancel"))
         Assert.Equal({"GASK", "Not kept"}, Ui(Function() {f.txtGroup.Text, f.txtName.Text}))
         Ui(Sub() f.txtName.Text = "")
-        StartUi(Sub() ClickItem(f.tsbNext))
+        StartUi(Sub() f.cboPeers.SelectedValue = "HRSTAFF")
         AnswerMessageBox("Yes")
         Assert.EndsWith("Group Name is Blank", AnswerMessageBox("OK"))
         Assert.Equal("GASK", Ui(Function() f.txtGroup.Text))
