@@ -458,9 +458,9 @@ Partial Friend Class frmUserData
 
 			' INPUT: We can proceed normally
 			_ChangingPeer = True
-			' FindString returns -1 when the user is not listed, which leaves cboPeers with no
-			' selection.
-			cboPeers.SelectedIndex = cboPeers.FindString(usr.RqusUser.ToString)
+			' FindStringExact returns -1 when the user is not listed, which leaves cboPeers with no
+			' selection; a longer id that starts with this one is not taken for it.
+			cboPeers.SelectedIndex = cboPeers.FindStringExact(usr.RqusUser.ToString)
 			_ChangingPeer = False
 
 		End If
