@@ -945,7 +945,6 @@ Partial Public Class frmAssociationsData
         ' them: the first function, no type or id, and GLOBAL flags.
         cboFunctions.SelectedIndex = 0
         cboTypes.SelectedIndex = -1
-
         cboId.DataSource = Nothing
         cmbSuperUser.SelectedIndex = 0
         cmbDisplayChangeLog.SelectedIndex = 0
